@@ -9,6 +9,6 @@ rm -rf tests/results; mkdir -p tests/results
 rc=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   name=$(basename "$dll" .dll)
-  mono "$runner" "$dll" -xml "tests/results/$name.xml" || rc=1
+  mono "$runner" "$dll" -parallel none -xml "tests/results/$name.xml" || rc=1
 done
 exit $rc
