@@ -95,7 +95,15 @@ namespace TORVAVIK.Win.Controls
             /// <summary>
             /// 末尾
             /// </summary>
-            Right
+            Right,
+            // The designers set these; Sort treats every one of them like Right.
+            ArworString,
+            Japanese,
+            Original,
+            FullWidthCharacter,
+            Upper_and_Lower_Triangle,
+            CodeName,
+            DownString
         }
 
         private SrotStrings srotString = SheetEx.SrotStrings.Right;
