@@ -151,10 +151,10 @@ namespace TORVAVIK.Win.Utility
 		Type typeWorkSheet;
 		Type typeWorkbook;
 		/// <summary>
-		/// Resolved by ProgID so that every call is late-bound and no interop assembly is
-		/// referenced.
+		/// Taken in Open from the object CreateObject makes by ProgID, so that every call is
+		/// late-bound and no interop assembly is referenced.
 		/// </summary>
-		private Type typeExcel = Type.GetTypeFromProgID("Excel.Application");
+		private Type typeExcel;
 		private object excel;
 		private object workBooks;
 		private object workBook;
@@ -494,7 +494,8 @@ namespace TORVAVIK.Win.Utility
 			try
 			{
 				// Excel.Application を作成
-				excel = typeExcel.InvokeMember( null, BindingFlags.CreateInstance, null, null, null );
+				excel = Microsoft.VisualBasic.Interaction.CreateObject( "Excel.Application" );
+				typeExcel = Type.GetTypeFromHandle( Type.GetTypeHandle( excel ) );
 
 				// 確認ダイアログを非表示にする(デフォルト)
 				typeExcel.InvokeMember( "DisplayAlerts", BindingFlags.SetProperty, null, excel, new object[]{false} );
@@ -554,7 +555,8 @@ namespace TORVAVIK.Win.Utility
 			try
 			{
 				// Excel.Application を作成
-				excel = typeExcel.InvokeMember( null, BindingFlags.CreateInstance, null, null, null );
+				excel = Microsoft.VisualBasic.Interaction.CreateObject( "Excel.Application" );
+				typeExcel = Type.GetTypeFromHandle( Type.GetTypeHandle( excel ) );
 
 				// 確認ダイアログを非表示にする(デフォルト)
 				typeExcel.InvokeMember( "DisplayAlerts", BindingFlags.SetProperty, null, excel, new object[]{false} );
