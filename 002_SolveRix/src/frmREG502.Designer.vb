@@ -234,7 +234,7 @@ Partial Class frmREG502
         Me.iedUserCd.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.iedUserCd.LengthAsByte = True
         Me.iedUserCd.Location = New System.Drawing.Point(484, 8)
-        Me.iedUserCd.MaxLength = 10
+        Me.iedUserCd.MaxLength = 3
         Me.iedUserCd.Name = "iedUserCd"
         Me.iedUserCd.PadString = Global.Microsoft.VisualBasic.ChrW(48)
         Me.iedUserCd.Size = New System.Drawing.Size(72, 20)

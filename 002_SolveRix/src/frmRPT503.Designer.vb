@@ -136,7 +136,7 @@ Partial Class frmRPT503
         Me.iedUserCd.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.iedUserCd.LengthAsByte = True
         Me.iedUserCd.Location = New System.Drawing.Point(96, 136)
-        Me.iedUserCd.MaxLength = 10
+        Me.iedUserCd.MaxLength = 3
         Me.iedUserCd.Name = "iedUserCd"
         Me.iedUserCd.PadString = CType("0", Char)
         Me.iedUserCd.Size = New System.Drawing.Size(72, 20)

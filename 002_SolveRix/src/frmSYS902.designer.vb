@@ -220,7 +220,7 @@ Partial Class frmSYS902
         Me.iedUserCd.ImeMode = System.Windows.Forms.ImeMode.Disable
         Me.iedUserCd.LengthAsByte = True
         Me.iedUserCd.Location = New System.Drawing.Point(104, 64)
-        Me.iedUserCd.MaxLength = 10
+        Me.iedUserCd.MaxLength = 3
         Me.iedUserCd.Name = "iedUserCd"
         Me.iedUserCd.PadString = "0"c
         Me.iedUserCd.Size = New System.Drawing.Size(72, 20)

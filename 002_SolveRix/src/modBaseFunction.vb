@@ -159,6 +159,43 @@ Public Module modBaseFunction
     End Function
 
     '********************************************************************************
+    ' Control配下の入力コントロールと表示欄のクリア処理
+    ' （シートの書式はそのまま）
+    ' 戻り値 : True = 正常:False = 異常
+    '********************************************************************************
+    Public Function G_fncClearControl(ByRef objArgs As Control) As Boolean
+
+        Try
+            ' 型ごとのメンバーは遅延バインディングで設定する
+            For Each objControl As Object In objArgs.Controls
+                Select Case True
+                    Case TypeOf objControl Is GrapeCity.Win.Input.Number
+                        ' 数値はそのまま（画面が表示時に値を設定し、値変更処理は値があるものとして動く）
+                    Case TypeOf objControl Is GrapeCity.Win.Input.Date
+                        objControl.Value = Nothing
+                    Case TypeOf objControl Is ComboBox, TypeOf objControl Is ListBox
+                        objControl.SelectedIndex = -1
+                        objControl.Text = ""
+                    Case TypeOf objControl Is TextBoxBase
+                        objControl.Text = ""
+                    Case TypeOf objControl Is Label AndAlso objControl.BorderStyle <> BorderStyle.None
+                        ' 枠付きのラベルは値の表示欄（項目名のラベルはそのまま）
+                        objControl.Text = ""
+                    Case TypeOf objControl Is Sheet
+                    Case objControl.HasChildren
+                        Call G_fncClearControl(objControl)
+                End Select
+            Next
+
+            Return True
+
+        Catch ex As Exception
+            Throw
+        End Try
+
+    End Function
+
+    '********************************************************************************
     ' Controlそれぞれへ使用可能状態へのセット
     ' 
     ' 戻り値 : True = 正常:False = 異常
