@@ -36,13 +36,20 @@ Public NotInheritable Class DialogWatcher
 
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Forms As New List(Of Form)
+    ''' <summary>A folder: save dialogs (Mono's FileDialog behind its DialogForm) save their proposed name there; Nothing cancels them.</summary>
+    Public SaveIn As String
     Private WithEvents timer As New Timer With {.Interval = 50, .Enabled = True}
 
     Private Sub timer_Tick(sender As Object, e As EventArgs) Handles timer.Tick
         For Each frm In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not Forms.Contains(f)).ToList()
             Forms.Add(frm)
             Dim text = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If text Is Nothing Then
+            Dim dlg = frm.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(frm)
+            If TypeOf dlg Is SaveFileDialog AndAlso SaveIn IsNot Nothing Then
+                Dim name = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), ComboBox)
+                name.Text = Path.Combine(SaveIn, name.Text)
+                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button).PerformClick()
+            ElseIf text Is Nothing Then
                 frm.Close()
             Else
                 Messages.Add(CStr(text.GetValue(frm)))
