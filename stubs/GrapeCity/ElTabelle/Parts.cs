@@ -281,12 +281,12 @@ namespace GrapeCity.Win.ElTabelle
         public object Value
         {
             get { return value; }
-            set { EditorBase e = Editor; this.value = e != null ? e.ToValue(value) : value is DBNull ? null : value; sheet.Touch(); }
+            set { object before = this.value; EditorBase e = Editor; this.value = e != null ? e.ToValue(value) : value is DBNull ? null : value; sheet.Touch(); Changed(before); }
         }
         public string Text
         {
             get { EditorBase e = Editor; return e != null ? e.ToText(value) : value == null ? "" : value.ToString(); }
-            set { EditorBase e = Editor; this.value = e != null ? e.FromText(value ?? "") : value; sheet.Touch(); }
+            set { object before = this.value; EditorBase e = Editor; this.value = e != null ? e.FromText(value ?? "") : value; sheet.Touch(); Changed(before); }
         }
         public Color BackColor
         {
@@ -310,6 +310,12 @@ namespace GrapeCity.Win.ElTabelle
         public object Tag { get; set; }
         internal bool Enabled { get { return column.Enabled && sheet.Enabled; } }
         internal AlignHorizontal AlignHorizontal { get { return row.AlignHorizontal != AlignHorizontal.NotSet ? row.AlignHorizontal : column.AlignHorizontal; } }
+
+        // A value set from code raises ValueChanged too (the forms' loads guard against it with P_blnEdit or reset their flags after).
+        void Changed(object before)
+        {
+            if (!Equals(before, value)) sheet.OnValueChanged(sheet.columns.IndexOf(column), sheet.rows.IndexOf(row));
+        }
 
         static Color First(Color a, Color b, Color c, Color d) { return !a.IsEmpty ? a : !b.IsEmpty ? b : !c.IsEmpty ? c : d; }
     }

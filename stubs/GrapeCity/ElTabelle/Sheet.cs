@@ -48,6 +48,9 @@ namespace GrapeCity.Win.ElTabelle
             {
                 Cell cell = this[e.ColumnIndex, e.RowIndex];
                 e.Cancel = EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor;
+                // A combo that takes no typed text opens its list instead.
+                SuperiorComboEditor combo = cell.Editor as SuperiorComboEditor;
+                if (!e.Cancel && combo != null && !combo.Editable) { e.Cancel = true; DropDown(e.ColumnIndex, e.RowIndex); }
             };
             grid.EditingControlShowing += (s, e) =>
             {
@@ -60,6 +63,14 @@ namespace GrapeCity.Win.ElTabelle
             grid.CurrentCellChanged += (s, e) => Moved();
             grid.KeyDown += (s, e) =>
             {
+                // F4 or Alt+Down opens a combo cell's list.
+                Point at = grid.CurrentCellAddress;
+                if ((e.KeyCode == Keys.F4 || e.Alt && e.KeyCode == Keys.Down) && at.Y >= 0 && at.Y < rows.Count && this[at.X, at.Y].Editor is SuperiorComboEditor)
+                {
+                    DropDown(at.X, at.Y);
+                    e.Handled = true;
+                    return;
+                }
                 if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ClippingData != null)
                     ClippingData(this, new ClippingDataEventArgs(ClippingAction.Copy));
                 // The form's KeyDown handlers (Down on the last row appends one) listen on the sheet.
@@ -435,7 +446,8 @@ namespace GrapeCity.Win.ElTabelle
         {
             Cell cell = this[column, row];
             object before = cell.Value;
-            cell.Text = text;
+            userEdit = true;
+            try { cell.Text = text; } finally { userEdit = false; }
             if (Equals(before, cell.Value)) return;
             Position at = new Position(column, row);
             if (CellNotify != null)
@@ -444,6 +456,26 @@ namespace GrapeCity.Win.ElTabelle
                 CellNotify(this, new CellNotifyEventArgs(CellNotifyEvents.ValueChanged, at));
             }
             if (ValueChanged != null) ValueChanged(this, new ValueChangedEventArgs(at));
+        }
+
+        bool userEdit;
+
+        // The combo's list under the cell; choosing an item is a user edit of the cell.
+        void DropDown(int column, int row)
+        {
+            ContextMenuStrip menu = new ContextMenuStrip();
+            foreach (ComboItem item in ((SuperiorComboEditor)this[column, row].Editor).Items)
+            {
+                string text = item.Content == null ? "" : item.Content.ToString();
+                menu.Items.Add(text.Length == 0 ? " " : text, null, (s, e) => { UserEdit(column, row, text); grid.InvalidateCell(column, row); });
+            }
+            Rectangle cell = grid.GetCellDisplayRectangle(column, row, false);
+            menu.Show(grid, new Point(cell.Left, cell.Bottom));
+        }
+
+        internal void OnValueChanged(int column, int row)
+        {
+            if (!userEdit && ValueChanged != null && column >= 0 && row >= 0) ValueChanged(this, new ValueChangedEventArgs(new Position(column, row)));
         }
 
         void Format(DataGridViewCellFormattingEventArgs e)
