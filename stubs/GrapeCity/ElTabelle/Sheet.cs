@@ -63,14 +63,6 @@ namespace GrapeCity.Win.ElTabelle
             grid.CurrentCellChanged += (s, e) => Moved();
             grid.KeyDown += (s, e) =>
             {
-                // F4 or Alt+Down opens a combo cell's list.
-                Point at = grid.CurrentCellAddress;
-                if ((e.KeyCode == Keys.F4 || e.Alt && e.KeyCode == Keys.Down) && at.Y >= 0 && at.Y < rows.Count && this[at.X, at.Y].Editor is SuperiorComboEditor)
-                {
-                    DropDown(at.X, at.Y);
-                    e.Handled = true;
-                    return;
-                }
                 if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ClippingData != null)
                     ClippingData(this, new ClippingDataEventArgs(ClippingAction.Copy));
                 // The form's KeyDown handlers (Down on the last row appends one) listen on the sheet.
@@ -78,7 +70,12 @@ namespace GrapeCity.Win.ElTabelle
             };
             grid.ColumnHeaderMouseClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, false);
             grid.ColumnHeaderMouseDoubleClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, true);
-            grid.RowHeaderMouseDoubleClick += (s, e) => RowHeaders.OnDoubleClick(e.RowIndex);
+            // Mono's grid raises no RowHeaderMouseDoubleClick; the hit test finds the row header.
+            grid.MouseDoubleClick += (s, e) =>
+            {
+                DataGridView.HitTestInfo hit = grid.HitTest(e.X, e.Y);
+                if (hit.Type == DataGridViewHitTestType.RowHeader) RowHeaders.OnDoubleClick(hit.RowIndex);
+            };
             grid.CellDoubleClick += (s, e) => { if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && CellDoubleClick != null) CellDoubleClick(this, new ClickEventArgs(e.ColumnIndex, e.RowIndex)); };
             Controls.Add(grid);
         }
@@ -461,8 +458,10 @@ namespace GrapeCity.Win.ElTabelle
         bool userEdit;
 
         // The combo's list under the cell; choosing an item is a user edit of the cell.
-        void DropDown(int column, int row)
+        bool DropDown(int column, int row)
         {
+            if (row < 0 || row >= rows.Count || column < 0 || !(this[column, row].Editor is SuperiorComboEditor)) return false;
+            if (grid.IsCurrentCellInEditMode) grid.EndEdit();
             ContextMenuStrip menu = new ContextMenuStrip();
             foreach (ComboItem item in ((SuperiorComboEditor)this[column, row].Editor).Items)
             {
@@ -471,6 +470,7 @@ namespace GrapeCity.Win.ElTabelle
             }
             Rectangle cell = grid.GetCellDisplayRectangle(column, row, false);
             menu.Show(grid, new Point(cell.Left, cell.Bottom));
+            return true;
         }
 
         internal void OnValueChanged(int column, int row)
@@ -514,6 +514,12 @@ namespace GrapeCity.Win.ElTabelle
             readonly Sheet sheet;
             internal Grid(Sheet sheet) { this.sheet = sheet; }
             protected override bool ProcessDialogKey(Keys keyData) { return sheet.Shortcut(keyData) || base.ProcessDialogKey(keyData); }
+            // F4 or Alt+Down opens a combo cell's list, also while the cell is being edited.
+            protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+            {
+                if ((keyData == Keys.F4 || keyData == (Keys.Alt | Keys.Down)) && sheet.DropDown(CurrentCellAddress.X, CurrentCellAddress.Y)) return true;
+                return base.ProcessCmdKey(ref msg, keyData);
+            }
         }
     }
 }
