@@ -46,7 +46,9 @@ Public NotInheritable Class DialogWatcher
                 frm.Close()
             Else
                 Messages.Add(CStr(text.GetValue(frm)))
-                frm.DialogResult = If(frm.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes), DialogResult.Yes, DialogResult.OK)
+                ' Mono places the box's buttons late, so the kind of box is read from its field.
+                Dim buttons = CType(frm.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), MessageBoxButtons)
+                frm.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK)
             End If
         Next
     End Sub
