@@ -48,6 +48,9 @@ namespace GrapeCity.Win.ElTabelle
             {
                 Cell cell = this[e.ColumnIndex, e.RowIndex];
                 e.Cancel = EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor;
+                // A combo that takes no typed text opens its list instead.
+                SuperiorComboEditor combo = cell.Editor as SuperiorComboEditor;
+                if (!e.Cancel && combo != null && !combo.Editable) { e.Cancel = true; DropDown(e.ColumnIndex, e.RowIndex); }
             };
             grid.EditingControlShowing += (s, e) =>
             {
@@ -67,7 +70,12 @@ namespace GrapeCity.Win.ElTabelle
             };
             grid.ColumnHeaderMouseClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, false);
             grid.ColumnHeaderMouseDoubleClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, true);
-            grid.RowHeaderMouseDoubleClick += (s, e) => RowHeaders.OnDoubleClick(e.RowIndex);
+            // Mono's grid raises no RowHeaderMouseDoubleClick; the hit test finds the row header.
+            grid.MouseDoubleClick += (s, e) =>
+            {
+                DataGridView.HitTestInfo hit = grid.HitTest(e.X, e.Y);
+                if (hit.Type == DataGridViewHitTestType.RowHeader) RowHeaders.OnDoubleClick(hit.RowIndex);
+            };
             grid.CellDoubleClick += (s, e) => { if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && CellDoubleClick != null) CellDoubleClick(this, new ClickEventArgs(e.ColumnIndex, e.RowIndex)); };
             Controls.Add(grid);
         }
@@ -435,7 +443,8 @@ namespace GrapeCity.Win.ElTabelle
         {
             Cell cell = this[column, row];
             object before = cell.Value;
-            cell.Text = text;
+            userEdit = true;
+            try { cell.Text = text; } finally { userEdit = false; }
             if (Equals(before, cell.Value)) return;
             Position at = new Position(column, row);
             if (CellNotify != null)
@@ -444,6 +453,29 @@ namespace GrapeCity.Win.ElTabelle
                 CellNotify(this, new CellNotifyEventArgs(CellNotifyEvents.ValueChanged, at));
             }
             if (ValueChanged != null) ValueChanged(this, new ValueChangedEventArgs(at));
+        }
+
+        bool userEdit;
+
+        // The combo's list under the cell; choosing an item is a user edit of the cell.
+        bool DropDown(int column, int row)
+        {
+            if (row < 0 || row >= rows.Count || column < 0 || !(this[column, row].Editor is SuperiorComboEditor)) return false;
+            if (grid.IsCurrentCellInEditMode) grid.EndEdit();
+            ContextMenuStrip menu = new ContextMenuStrip();
+            foreach (ComboItem item in ((SuperiorComboEditor)this[column, row].Editor).Items)
+            {
+                string text = item.Content == null ? "" : item.Content.ToString();
+                menu.Items.Add(text.Length == 0 ? " " : text, null, (s, e) => { UserEdit(column, row, text); grid.InvalidateCell(column, row); });
+            }
+            Rectangle cell = grid.GetCellDisplayRectangle(column, row, false);
+            menu.Show(grid, new Point(cell.Left, cell.Bottom));
+            return true;
+        }
+
+        internal void OnValueChanged(int column, int row)
+        {
+            if (!userEdit && ValueChanged != null && column >= 0 && row >= 0) ValueChanged(this, new ValueChangedEventArgs(new Position(column, row)));
         }
 
         void Format(DataGridViewCellFormattingEventArgs e)
@@ -482,6 +514,12 @@ namespace GrapeCity.Win.ElTabelle
             readonly Sheet sheet;
             internal Grid(Sheet sheet) { this.sheet = sheet; }
             protected override bool ProcessDialogKey(Keys keyData) { return sheet.Shortcut(keyData) || base.ProcessDialogKey(keyData); }
+            // F4 or Alt+Down opens a combo cell's list, also while the cell is being edited.
+            protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+            {
+                if ((keyData == Keys.F4 || keyData == (Keys.Alt | Keys.Down)) && sheet.DropDown(CurrentCellAddress.X, CurrentCellAddress.Y)) return true;
+                return base.ProcessCmdKey(ref msg, keyData);
+            }
         }
     }
 }
