@@ -101,9 +101,10 @@ Partial Public Class frmMST002
 
             '画面クリア
             Call Me.P_fncClear(MASTER_MODE.REFERENCE, True)
-            ' An empty master opens straight in insert mode. False skips running the query again.
+            ' An empty master opens straight in insert mode. True runs the query again, which pads
+            ' the grid to MAX_ROW blank rows to type into.
             If eshList.MaxRows = 0 Then
-                Call Me.P_fncClear(MASTER_MODE.INSERT, False)
+                Call Me.P_fncClear(MASTER_MODE.INSERT, True)
             End If
         Catch ex As Exception
 

@@ -46,7 +46,7 @@ Public NotInheritable Class DialogWatcher
                 frm.Close()
             Else
                 Messages.Add(CStr(text.GetValue(frm)))
-                frm.DialogResult = If(frm.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes), DialogResult.Yes, DialogResult.OK)
+                frm.DialogResult = If({MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel}.Contains(CType(frm.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), MessageBoxButtons)), DialogResult.Yes, DialogResult.OK)
             End If
         Next
     End Sub

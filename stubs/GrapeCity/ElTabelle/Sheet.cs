@@ -66,8 +66,13 @@ namespace GrapeCity.Win.ElTabelle
                 OnKeyDown(e);
             };
             grid.ColumnHeaderMouseClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, false);
-            grid.ColumnHeaderMouseDoubleClick += (s, e) => ColumnHeaders.OnClick(e.ColumnIndex, true);
-            grid.RowHeaderMouseDoubleClick += (s, e) => RowHeaders.OnDoubleClick(e.RowIndex);
+            // Mono's grid raises no header double-click events, so the hit test finds the header.
+            grid.MouseDoubleClick += (s, e) =>
+            {
+                DataGridView.HitTestInfo hit = grid.HitTest(e.X, e.Y);
+                if (hit.Type == DataGridViewHitTestType.RowHeader) RowHeaders.OnDoubleClick(hit.RowIndex);
+                else if (hit.Type == DataGridViewHitTestType.ColumnHeader) ColumnHeaders.OnClick(hit.ColumnIndex, true);
+            };
             grid.CellDoubleClick += (s, e) => { if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && CellDoubleClick != null) CellDoubleClick(this, new ClickEventArgs(e.ColumnIndex, e.RowIndex)); };
             Controls.Add(grid);
         }
@@ -389,6 +394,7 @@ namespace GrapeCity.Win.ElTabelle
             try
             {
                 if (grid.ColumnCount != columns.Count) grid.ColumnCount = columns.Count;
+                int last = columns.FindLastIndex(x => !x.Hidden);
                 for (int c = 0; c < columns.Count; c++)
                 {
                     DataGridViewColumn column = grid.Columns[c];
@@ -396,7 +402,7 @@ namespace GrapeCity.Win.ElTabelle
                     column.HeaderText = columns[c].Header.Caption;
                     column.Width = Math.Max(columns[c].Width, column.MinimumWidth);
                     column.Visible = !columns[c].Hidden;
-                    column.AutoSizeMode = AutoExtendLastColumn && c == columns.Count - 1 ? DataGridViewAutoSizeColumnMode.Fill : DataGridViewAutoSizeColumnMode.None;
+                    column.AutoSizeMode = AutoExtendLastColumn && c == last ? DataGridViewAutoSizeColumnMode.Fill : DataGridViewAutoSizeColumnMode.None;
                 }
                 if (columns.Count > 0 && grid.RowCount != rows.Count) grid.RowCount = rows.Count;
                 if (active.Row >= 0 && active.Row < grid.RowCount && active.Column >= 0 && active.Column < grid.ColumnCount
