@@ -248,6 +248,13 @@ Public Class frmRPT501
 #Region "関数"
 
     ''' <summary>
+    ''' 帳票出力画面（frmRPT000）が実行する帳票を返す
+    ''' </summary>
+    Public Function G_fncGetReport() As Object
+        Return New rptRPT501
+    End Function
+
+    ''' <summary>
     ''' This writes the attendance workbook from AttendanceSheet.xls. It returns False only when
     ''' G_fncGetFilePath fails. When there are no rows it shows a message and still returns True,
     ''' and exceptions go back to the caller.

@@ -92,7 +92,7 @@ Public Class rptRPT501
       Try
         If (dbReader.HasRows = True) Then
 
-          Dim objCompanyMaster As CompanyMaster = New CompanyMaster
+          Dim objCompanyMaster As CompanyMaster = New CompanyMaster("*")
           Dim lngCnt As Integer
 
 
