@@ -11,7 +11,6 @@ Public Class frmMST015_01
     Private P_strKindCd As String = ""                                  '種別コード
     Private P_strKindNm As String = ""                                  '種別名称
     Private P_intCodeLength As Integer = 2                              'コード桁数
-    Private P_blnReturn As Boolean = False                              '登録したか
 
     Private Enum LIST_COL_NO                                            'スプレッドの列番号
         CODE = 0
