@@ -47,7 +47,9 @@ namespace GrapeCity.Win.ElTabelle
             grid.CellBeginEdit += (s, e) =>
             {
                 Cell cell = this[e.ColumnIndex, e.RowIndex];
-                e.Cancel = EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor;
+                // Like WinForms, a key held with Ctrl or Alt starts no edit (Mono's grid would, taking the focus back from where the form's Ctrl+F put it).
+                e.Cancel = EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor
+                    || (ModifierKeys & (Keys.Control | Keys.Alt)) != 0;
                 // A combo that takes no typed text opens its list instead.
                 SuperiorComboEditor combo = cell.Editor as SuperiorComboEditor;
                 if (!e.Cancel && combo != null && !combo.Editable) { e.Cancel = true; DropDown(e.ColumnIndex, e.RowIndex); }
@@ -403,9 +405,10 @@ namespace GrapeCity.Win.ElTabelle
                     DataGridViewColumn column = grid.Columns[c];
                     column.SortMode = DataGridViewColumnSortMode.NotSortable;
                     column.HeaderText = columns[c].Header.Caption;
-                    column.Width = Math.Max(columns[c].Width, column.MinimumWidth);
                     column.Visible = !columns[c].Hidden;
                     column.AutoSizeMode = AutoExtendLastColumn && c == last ? DataGridViewAutoSizeColumnMode.Fill : DataGridViewAutoSizeColumnMode.None;
+                    // Mono's grid would keep a width set on the filling column (any Redraw = True shrank it).
+                    if (column.AutoSizeMode != DataGridViewAutoSizeColumnMode.Fill) column.Width = Math.Max(columns[c].Width, column.MinimumWidth);
                 }
                 if (columns.Count > 0 && grid.RowCount != rows.Count) grid.RowCount = rows.Count;
                 if (active.Row >= 0 && active.Row < grid.RowCount && active.Column >= 0 && active.Column < grid.ColumnCount
@@ -520,6 +523,13 @@ namespace GrapeCity.Win.ElTabelle
             {
                 if ((keyData == Keys.F4 || keyData == (Keys.Alt | Keys.Down)) && sheet.DropDown(CurrentCellAddress.X, CurrentCellAddress.Y)) return true;
                 return base.ProcessCmdKey(ref msg, keyData);
+            }
+            // Mono's grid gives a key the cell editor wants to the editor alone; the form's KeyPreview (Ctrl+F) sees it first.
+            protected override bool ProcessKeyPreview(ref Message m)
+            {
+                IDataGridViewEditingControl editor = IsCurrentCellInEditMode ? EditingControl as IDataGridViewEditingControl : null;
+                if (m.Msg == 0x100 && editor != null && editor.EditingControlWantsInputKey((Keys)m.WParam.ToInt32() | ModifierKeys, false) && sheet.ProcessKeyPreview(ref m)) return true;
+                return base.ProcessKeyPreview(ref m);
             }
         }
     }
