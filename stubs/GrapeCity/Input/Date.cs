@@ -11,7 +11,6 @@ namespace GrapeCity.Win.Input
         private DateTimeEx value;
         private DateFormat format, displayFormat;
         private HighlightText highlightText;
-        private bool editing;
 
         public HighlightText HighlightText
         {
@@ -37,23 +36,10 @@ namespace GrapeCity.Win.Input
             set { this.value = value; this.ShowValue(); }
         }
 
-        private void ShowValue()
+        protected override void ShowValue()
         {
             DateFormat shown = this.editing && this.format != null ? this.format : this.displayFormat;
             this.Text = shown != null ? shown.Render(this.value) : this.value == null ? "" : this.value.ToString();
-        }
-
-        protected override void OnEnter(EventArgs e)
-        {
-            this.editing = true;
-            this.ShowValue();
-            base.OnEnter(e);
-        }
-
-        protected override void OnLeave(EventArgs e)
-        {
-            this.editing = false;
-            base.OnLeave(e);
         }
 
         /// <summary>Reads the typed text into Value (in Format's pattern, else any date) before the handlers see it.</summary>

@@ -10,6 +10,8 @@ namespace GrapeCity.Win.Input
     {
         /// <summary>Set by the subclass's HighlightText: the whole text is selected on entry.</summary>
         protected bool highlightOnEnter;
+        /// <summary>True while the box has focus: Date and Number then show their value in Format, else in DisplayFormat.</summary>
+        protected bool editing;
 
         // Held for the callers; WinForms draws a disabled box in its own colours.
         public Color DisabledBackColor { get; set; }
@@ -27,13 +29,24 @@ namespace GrapeCity.Win.Input
         public virtual void BeginInit() { }
         public virtual void EndInit() { }
 
+        /// <summary>Shows the value in the format that fits the editing state (Date and Number).</summary>
+        protected virtual void ShowValue() { }
+
         protected override void OnEnter(EventArgs e)
         {
+            this.editing = true;
+            this.ShowValue();
             base.OnEnter(e);
             if (this.highlightOnEnter)
             {
                 this.SelectAll();
             }
+        }
+
+        protected override void OnLeave(EventArgs e)
+        {
+            this.editing = false;
+            base.OnLeave(e);
         }
     }
 }

@@ -10,7 +10,7 @@ namespace GrapeCity.Win.Input
     {
         private decimal? value;
         private NumberFormat format, displayFormat;
-        private bool initializing, editing;
+        private bool initializing;
 
         public event EventHandler ValueChanged;
 
@@ -56,23 +56,10 @@ namespace GrapeCity.Win.Input
         public override void BeginInit() { this.initializing = true; }
         public override void EndInit() { this.initializing = false; }
 
-        private void ShowValue()
+        protected override void ShowValue()
         {
             NumberFormat shown = this.editing && this.format != null ? this.format : this.displayFormat;
             this.Text = shown != null ? shown.Render(this.value) : Convert.ToString(this.value);
-        }
-
-        protected override void OnEnter(EventArgs e)
-        {
-            this.editing = true;
-            this.ShowValue();
-            base.OnEnter(e);
-        }
-
-        protected override void OnLeave(EventArgs e)
-        {
-            this.editing = false;
-            base.OnLeave(e);
         }
 
         /// <summary>Reads the typed text into Value (clamped to Min/MaxValue) before the handlers see it.</summary>
