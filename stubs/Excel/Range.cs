@@ -59,7 +59,7 @@ namespace ExcelStandIn
             get { return this.Top == 0 && this.Bottom == MaxRow; }
         }
 
-        /// <summary>Typed-in semantics: "'x" is the text x, "" empties, text that reads as a number, time or date becomes one.</summary>
+        /// <summary>Typed-in semantics: "'x" is the text x, "" empties, text that reads as a number, or as a time or date in the culture's own patterns, becomes one; other text stays text.</summary>
         public object Value
         {
             set
@@ -256,7 +256,7 @@ namespace ExcelStandIn
             {
                 this.PutDate(cell, date.TimeOfDay.TotalDays, "h:mm");
             }
-            else if (DateTime.TryParse(text, CultureInfo.CurrentCulture, DateTimeStyles.None, out date))
+            else if (DateTime.TryParseExact(text, CultureInfo.CurrentCulture.DateTimeFormat.GetAllDateTimePatterns(), CultureInfo.CurrentCulture, DateTimeStyles.None, out date))
             {
                 this.Put(cell, date);
             }

@@ -43,7 +43,7 @@ Public Class ExcelOutputTests
 
     Private Shared Sub Attend(user As String, day As Date, kind As String, start As String, finish As String, work As Double, break As Double, over As Double, night As Double)
         G_objDbClient.ExecuteNonQuery("INSERT INTO BDT501 (WORK_DT, USER_CD, WORK_KIND_CD, START_TIME, END_TIME, WORK_TIME, BREAK_TIME, RESERVE_TIME1, RESERVE_TIME2, MEMO) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
-                                      day, user, kind, start, finish, work, break, over, night, "memo" & day.Day)
+                                      day, user, kind, start, finish, work, break, over, night, "nov" & day.Day)
     End Sub
 
     Private Shared Sub Expense(user As String, day As Date, no As Integer, price As Integer)
@@ -79,8 +79,8 @@ Public Class ExcelOutputTests
         Dim at = Book("勤怠表").GetSheetAt(0)
         Assert.Equal({"株式会社サンプル", 2026.0, 12.0, #12/1/2026#.ToOADate(), #12/31/2026#.ToOADate(), "管理者"},
                      {Cell(at, 2, 2), Cell(at, 3, 2), Cell(at, 3, 4), Cell(at, 4, 2), Cell(at, 4, 4), Cell(at, 5, 2)})
-        ' one row a day from row 8: date, start, end, break, work, overtime, night, kind, memo
-        Assert.Equal({#12/2/2026#.ToOADate(), 0.375, 0.75, 1.0, 8.0, 0.5, 0.25, "出勤", "memo2"}, Enumerable.Range(1, 9).Select(Function(c) Cell(at, 9, c)))
+        ' one row a day from row 8: date, start, end, break, work, overtime, night, kind, memo (text, though DateTime.TryParse reads "nov2")
+        Assert.Equal({#12/2/2026#.ToOADate(), 0.375, 0.75, 1.0, 8.0, 0.5, 0.25, "出勤", "nov2"}, Enumerable.Range(1, 9).Select(Function(c) Cell(at, 9, c)))
         Assert.Equal("有給休暇", Cell(at, 10, 8))
         Assert.Null(Cell(at, 11, 1))
         Assert.Equal({2.0, 17.0, 2.0, 0.25}, Enumerable.Range(4, 4).Select(Function(c) Cell(at, 39, c)))
