@@ -81,6 +81,29 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub Print_PrintsWithoutError_AndLeavesNoFormOpen()
+        Dim before = Application.OpenForms.Count, messages As New List(Of String)
+        Using timer As New Timer With {.Interval = 50, .Enabled = True}, frm As New frmRPT501
+            AddHandler timer.Tick, Sub()
+                                       Dim rpt = Application.OpenForms.OfType(Of frmRPT000)().FirstOrDefault(Function(f) f.Visible)
+                                       If rpt Is Nothing Then Return
+                                       timer.Stop()
+                                       Using dialogs As New DialogWatcher      ' records an error box instead of waiting on it
+                                           dialogs.Forms.Add(rpt)
+                                           rpt.btnPrint.PerformClick()
+                                           messages.AddRange(dialogs.Messages)
+                                       End Using
+                                       rpt.btnBack.PerformClick()
+                                   End Sub
+            frm.Show()
+            frm.btnPrint.PerformClick()
+        End Using
+        Assert.Empty(messages)
+        ' The application ends when its last form closes: printing must leave none behind.
+        Assert.Equal(before, Application.OpenForms.Count)
+    End Sub
+
+    <Fact>
     Public Sub Print_ChecksDocumentsAndRowsFirst()
         Using dialogs As New DialogWatcher, frm As New frmRPT501
             frm.Show()
