@@ -65,6 +65,9 @@ Public Class frmREG500
         For Each mnuGroup As ToolStripMenuItem In mnuMain.Items.OfType(Of ToolStripMenuItem)()
             For Each mnuItem As ToolStripItem In mnuGroup.DropDownItems
                 If mnuItem.Text = txtSearch.Text Then
+                    '選択を消す：一つの選択で開くのは一度だけ（続く Enter や一覧の表示で再び開かない）
+                    txtSearch.SelectedIndex = -1
+                    txtSearch.Text = ""
                     mnuItem.PerformClick()
                     Exit Sub
                 End If

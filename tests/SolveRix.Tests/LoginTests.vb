@@ -51,3 +51,20 @@ Public Class CalendarTests
         Assert.Equal(rows, CInt(G_objDbClient.ExecuteScalar("SELECT COUNT(*) FROM BMT012")))
     End Sub
 End Class
+
+''' <summary>The main window's search combo (frmREG500).</summary>
+Public Class MainWindowTests
+    Implements IClassFixture(Of FreshDatabase)
+
+    <Fact>
+    Public Sub Search_OpensTheChosenScreenOnce()
+        G_stcUserInfo.strUserCd = "999"         ' logged in: closing the login screen keeps the main window
+        Using dialogs As New DialogWatcher, main As New frmREG500
+            main.Show()
+            Application.DoEvents()              ' Shown: the combo gets the menu's screen names, the login screen opens and is closed
+            main.txtSearch.SelectedIndex = main.txtSearch.FindStringExact("ISJexインターフェース")    ' chosen from the list
+            main.GetType().GetMethod("txtSearch_Select", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {main.txtSearch, New KeyEventArgs(Keys.Enter)})
+            Assert.Single(dialogs.Forms.OfType(Of frmSYS902)())
+        End Using
+    End Sub
+End Class
