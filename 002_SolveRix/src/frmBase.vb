@@ -19,7 +19,53 @@ Public Class frmBase
     Protected P_blnUpdateFlg As Boolean = False
 #End Region
 
+#Region "フォームイベント"
+    ''' <summary>
+    ''' 画面表示時処理（ボタンとその台のパネルにシステム色を設定）
+    ''' </summary>
+    Private Sub frmBase_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        P_fncSetSystemColor(Me)
+    End Sub
+
+    ''' <summary>
+    ''' ボタンのフォーカス取得時処理（同じ台にある同じ Tag のボタンのうち、フォーカスのあるものを選択反転色に）
+    ''' </summary>
+    Private Sub Button_Enter(ByVal sender As Object, ByVal e As EventArgs)
+        G_fncButtonFocus(sender.Parent, sender)
+    End Sub
+#End Region
+
 #Region "ファンクション"
+    ''' <summary>
+    ''' 配下の検索ボタン（Tag "1"）、分類ボタン（Tag "2"）、機能ボタン（Tag "3"）とその台のパネルにシステム色を設定し、
+    ''' ボタンのフォーカス取得を Button_Enter に結びます。
+    ''' </summary>
+    ''' <param name="ctlParent">対象のコントロール</param>
+    Private Sub P_fncSetSystemColor(ByVal ctlParent As Control)
+        For Each ctlControl As Control In ctlParent.Controls
+            Dim btnButton As Button = TryCast(ctlControl, Button)
+            Select Case ctlControl.Tag
+                Case "1"
+                    ctlControl.ForeColor = G_stcUserInfo.objFuncColor
+                Case "2"
+                    ctlControl.BackColor = G_stcUserInfo.objGroupColor
+                    ctlControl.ForeColor = G_stcUserInfo.objGroupFColor
+                Case "3"
+                    ctlControl.BackColor = G_stcUserInfo.objFuncColor
+                    ctlControl.ForeColor = G_stcUserInfo.objFuncFColor
+                Case Else
+                    btnButton = Nothing
+            End Select
+            If btnButton IsNot Nothing Then
+                ' 分類・機能ボタンの枠は背景色に合わせる（システムプロパティのサンプルと同じ）
+                If btnButton.Tag <> "1" Then btnButton.FlatAppearance.BorderColor = btnButton.BackColor
+                btnButton.FlatAppearance.MouseOverBackColor = G_stcUserInfo.objReverceColor
+                AddHandler btnButton.Enter, AddressOf Button_Enter
+            End If
+            P_fncSetSystemColor(ctlControl)
+        Next
+    End Sub
+
     ''' <summary>
     ''' 画面のタイトルを返します。
     ''' </summary>

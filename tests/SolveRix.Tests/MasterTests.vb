@@ -150,6 +150,21 @@ Public Class MasterTests
     End Sub
 
     <Fact>
+    Public Sub Screens_OpenInTheSystemColours_AndAFocusedButtonTakesTheSelectionColour()
+        G_objDbClient.ExecuteNonQuery("UPDATE SAT001 SET VALUE1 = ?, VALUE2 = ?, VALUE5 = ? WHERE KIND_CD = 'SYSTEM_COLOR' AND CODE = '*'",
+                                      ColorTranslator.ToWin32(Color.Maroon), ColorTranslator.ToWin32(Color.Yellow), ColorTranslator.ToWin32(Color.Orange))
+        G_fncGetUserInfo("999")
+        Using f As New frmSYS004
+            f.Show()
+            ' The function bar in 機能背景色 with 機能文字色 text, 選択反転色 under the mouse (not the designer's Navy, White, Lime).
+            Assert.Equal({Color.Maroon.ToArgb(), Color.Maroon.ToArgb(), Color.Yellow.ToArgb(), Color.Orange.ToArgb()},
+                         {f.pnlRunButton.BackColor.ToArgb(), f.btnReg.BackColor.ToArgb(), f.btnReg.ForeColor.ToArgb(), f.btnReg.FlatAppearance.MouseOverBackColor.ToArgb()})
+            f.ActiveControl = f.btnClose
+            Assert.Equal({Color.Orange.ToArgb(), Color.Maroon.ToArgb()}, {f.btnClose.BackColor.ToArgb(), f.btnReg.BackColor.ToArgb()})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExcelOutput_WritesTheVisibleColumnsToAnXls()
         Dim folder = Path.Combine(Path.GetTempPath(), "SolveRix.Excel." & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
