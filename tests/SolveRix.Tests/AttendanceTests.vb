@@ -170,6 +170,17 @@ Public Class AttendanceTests
             Assert.Equal("登録しました。", dialogs.Messages.Last())
             Assert.Equal(2, CInt(G_objDbClient.ExecuteScalar("SELECT COUNT(*) FROM BDT502 WHERE USER_CD = ?", "999")))
             Assert.Equal("客先", CStr(G_objDbClient.ExecuteScalar("SELECT MEMO FROM BDT502 WHERE WORK_DT = ? AND DETAIL_NO = 2", first.ToString("yyyy-MM-dd HH:mm:ss"))))
+
+            ' Ctrl+C on row 1's cells and Ctrl+V on row 3 (the grid's own paste: a copy turns the form's off) are the user's edits, which 登録 stores.
+            Dim grid = s.Controls.OfType(Of DataGridView)().Single()
+            Dim key = GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            For c = 0 To 8 : grid(c, 1).Selected = True : Next
+            key.Invoke(grid, {New KeyEventArgs(Keys.Control Or Keys.C)})
+            s.ActivePosition = New Position(0, 2)
+            key.Invoke(grid, {New KeyEventArgs(Keys.Control Or Keys.V)})
+            Assert.True(frm.F_UpdateFlg)
+            DialogWatcher.Raise(frm, "btnReg_Click")
+            Assert.Equal(2, CInt(G_objDbClient.ExecuteScalar("SELECT COUNT(*) FROM BDT502 WHERE PRICE = ?", CLng(s(7, 1).Value))))
             dialogs.Dispose()
 
             ' frmMST015 from the transport column: the last entry moved to the top, one added.

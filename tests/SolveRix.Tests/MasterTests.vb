@@ -100,7 +100,8 @@ Public Class MasterTests
             Assert.True(f.btnOK.Visible)
         End Using
 
-        ' The picker: a double-click on the department cell of frmMST001 opens frmMST002; OK on its second row returns it.
+        ' The picker: a double-click on the department cell of frmMST001 opens frmMST002; OK on its second row returns it,
+        ' and the code stays when the cell's editor, which the double-click's second click opened, is left.
         G_stcUserInfo.strUserCd = "999"
         Using f As New frmMST001, timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick,
@@ -113,7 +114,11 @@ Public Class MasterTests
                 End Sub
             timer.Start()
             f.Show()
-            Fire(f, "eshList_CellDoubleClick", f.eshList, New ClickEventArgs(3, 2))
+            Dim grid = f.eshList.Controls.OfType(Of DataGridView)().Single()
+            f.eshList.ActivePosition = New Position(3, 2)
+            grid.BeginEdit(True)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(3, 2)})
+            f.eshList.ActivePosition = New Position(5, 2)
             Assert.Equal({"002", "総務"}, {f.eshList(3, 2).Text, f.eshList(4, 2).Text})
         End Using
     End Sub

@@ -48,8 +48,7 @@ namespace GrapeCity.Win.ElTabelle
             {
                 Cell cell = this[e.ColumnIndex, e.RowIndex];
                 // Like WinForms, a key held with Ctrl or Alt starts no edit (Mono's grid would, taking the focus back from where the form's Ctrl+F put it).
-                e.Cancel = EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor
-                    || (ModifierKeys & (Keys.Control | Keys.Alt)) != 0;
+                e.Cancel = Locked(cell) || (ModifierKeys & (Keys.Control | Keys.Alt)) != 0;
                 // A combo that takes no typed text opens its list instead.
                 SuperiorComboEditor combo = cell.Editor as SuperiorComboEditor;
                 if (!e.Cancel && combo != null && !combo.Editable) { e.Cancel = true; DropDown(e.ColumnIndex, e.RowIndex); }
@@ -67,6 +66,8 @@ namespace GrapeCity.Win.ElTabelle
             {
                 if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ClippingData != null)
                     ClippingData(this, new ClippingDataEventArgs(ClippingAction.Copy));
+                if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ActiveCell != null) Clipboard.SetText(BlockText());
+                if (AllowClipboard && e.Control && e.KeyCode == Keys.V && Clipboard.ContainsText()) Paste(Clipboard.GetText());
                 // The form's KeyDown handlers (Down on the last row appends one) listen on the sheet.
                 OnKeyDown(e);
             };
@@ -461,6 +462,35 @@ namespace GrapeCity.Win.ElTabelle
 
         bool userEdit;
 
+        // Cells the user cannot edit: all of a read-only sheet, a disabled column's, labels and images.
+        bool Locked(Cell cell)
+        {
+            return EditType == EditType.ReadOnly || !cell.Enabled || cell.Editor is LabelEditor || cell.Editor is ImageEditor;
+        }
+
+        // The selected block as the clipboard takes it: cells' texts separated by tabs, each row ending in a line break.
+        string BlockText()
+        {
+            Range r = GetBlocks(BlocksType.Selection)[0];
+            string text = "";
+            for (int w = r.TopRow; w <= r.BottomRow; w++)
+                for (int c = r.LeftColumn; c <= r.RightColumn; c++) text += this[c, w].Text + (c < r.RightColumn ? "\t" : "\r\n");
+            return text;
+        }
+
+        // Ctrl+V: the clipboard's rows and tab-separated cells go in from the active cell as the user's edits; what falls past the sheet's edges or on a cell the user cannot edit is dropped.
+        void Paste(string text)
+        {
+            if (ClippingData != null) ClippingData(this, new ClippingDataEventArgs(ClippingAction.Paste));
+            string[] lines = text.Split('\n');
+            for (int w = 0; w < lines.Length - (text.EndsWith("\n") ? 1 : 0) && active.Row + w < rows.Count; w++)
+            {
+                string[] cells = lines[w].TrimEnd('\r').Split('\t');
+                for (int c = 0; c < cells.Length && active.Column + c < columns.Count; c++)
+                    if (!Locked(this[active.Column + c, active.Row + w])) UserEdit(active.Column + c, active.Row + w, cells[c]);
+            }
+        }
+
         // The combo's list under the cell; choosing an item is a user edit of the cell.
         bool DropDown(int column, int row)
         {
@@ -479,6 +509,8 @@ namespace GrapeCity.Win.ElTabelle
 
         internal void OnValueChanged(int column, int row)
         {
+            // An editor open on a cell that code writes shows the new value, or leaving the cell would commit its old text over it.
+            if (!userEdit && grid.IsCurrentCellInEditMode && grid.CurrentCellAddress == new Point(column, row)) grid.RefreshEdit();
             if (!userEdit && ValueChanged != null && column >= 0 && row >= 0) ValueChanged(this, new ValueChangedEventArgs(new Position(column, row)));
         }
 
