@@ -64,9 +64,11 @@ namespace GrapeCity.Win.ElTabelle
             grid.CurrentCellChanged += (s, e) => Moved();
             grid.KeyDown += (s, e) =>
             {
-                if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ClippingData != null)
-                    ClippingData(this, new ClippingDataEventArgs(ClippingAction.Copy));
-                if (AllowClipboard && e.Control && e.KeyCode == Keys.C && ActiveCell != null) Clipboard.SetText(BlockText());
+                if (AllowClipboard && e.Control && e.KeyCode == Keys.C)
+                {
+                    if (ClippingData != null) ClippingData(this, new ClippingDataEventArgs(ClippingAction.Copy));
+                    if (ActiveCell != null) Clipboard.SetText(BlockText());
+                }
                 if (AllowClipboard && e.Control && e.KeyCode == Keys.V && Clipboard.ContainsText()) Paste(Clipboard.GetText());
                 // The form's KeyDown handlers (Down on the last row appends one) listen on the sheet.
                 OnKeyDown(e);
