@@ -110,14 +110,20 @@ namespace TORVAVIK.Win.Controls
                         // The total is summed here, in the legend loop, because both pie loops
                         // below divide by it. Any pie drawing must stay after this loop.
                         countAll += areaStyles[i].Count;
-                        graph.FillRectangle(new SolidBrush(areaStyles[i].TopColor), point3X, point2Y, 15, 15);
-                        graph.DrawRectangle(new Pen(areaStyles[i].ShadowColor), point3X, point2Y, 15, 15);
-                        graph.DrawString(areaStyles[i].Text, new System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, point3X + 17, point2Y + 3);
+                        using (SolidBrush brush = new SolidBrush(areaStyles[i].TopColor))
+                            graph.FillRectangle(brush, point3X, point2Y, 15, 15);
+                        using (Pen pen = new Pen(areaStyles[i].ShadowColor))
+                            graph.DrawRectangle(pen, point3X, point2Y, 15, 15);
+                        using (System.Drawing.Font font = new System.Drawing.Font("ＭＳ ゴシック", 9))
+                            graph.DrawString(areaStyles[i].Text, font, Brushes.Black, point3X + 17, point2Y + 3);
                         // The next legend entry moves right by the swatch, a gap, and 12 pixels
                         // per character. From x 15, the text "ABC" moves the next swatch to 15 +
                         // 30 + 36 = 81. Nothing wraps, so long labels run past the box.
                         point3X += 30 + areaStyles[i].Text.Length * 12;
                     }
+                    // With every count zero there is no share to draw: 0 / 0 would give NaN angles.
+                    if (countAll == 0)
+                        return;
 
                     //シャドウ
                     for (int shadow = 0; shadow < 20; shadow++)
@@ -132,7 +138,8 @@ namespace TORVAVIK.Win.Controls
                             // counts keep their share. Counts 1 and 2 give 120 and 240 degrees;
                             // integer division would give 0 for both.
                             angle = (float)(360d * areaStyles[i].Count / countAll);
-                            graph.FillPie(new SolidBrush(areaStyles[i].ShadowColor), 10, point1Y + 20 - shadow, width, height, fromAngle, angle);
+                            using (SolidBrush brush = new SolidBrush(areaStyles[i].ShadowColor))
+                                graph.FillPie(brush, 10, point1Y + 20 - shadow, width, height, fromAngle, angle);
                             fromAngle += angle;
                         }
                     }
@@ -146,7 +153,8 @@ namespace TORVAVIK.Win.Controls
                         // GDI+ measures angles clockwise from the positive x axis. The default
                         // StartAngle of -90 puts the first slice at twelve o'clock. With counts 3
                         // and 1 the slices sweep 270 and 90 degrees.
-                        graph.FillPie(new SolidBrush(areaStyles[i].TopColor), 10, point1Y, width, height, fromAngle, angle);
+                        using (SolidBrush brush = new SolidBrush(areaStyles[i].TopColor))
+                            graph.FillPie(brush, 10, point1Y, width, height, fromAngle, angle);
                         fromAngle += angle;
                     }
                 }
@@ -221,6 +229,8 @@ namespace TORVAVIK.Win.Controls
                     graph.DrawString(areaStyles[i].Text, new System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, point3X + 17, point2Y + 3);
                     point3X += 30 + areaStyles[i].Text.Length * 12;
                 }
+                if (countAll == 0)
+                    return;
 
                 //シャドウ
                 for (int shadow = 0; shadow < 20; shadow++)

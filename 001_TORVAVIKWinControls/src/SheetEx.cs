@@ -238,8 +238,11 @@ namespace TORVAVIK.Win.Controls
                 sp.MaxColumns = this.MaxColumns;
 
                 // Only values are copied; editors and formatting of this grid are not carried
-                // over.
+                // over, so the hidden marks that the hiddenOut check below reads are set here.
                 sp.Copy(this, new Range("*:*"), new Position("A1"), DataTransferMode.Value);
+                if (hiddenOut == false)
+                    for (int c = 0; c < this.MaxColumns; c++)
+                        sp.Columns[c].Hidden = this.Columns[c].Hidden;
 
                 int i;
                 if (headerOut)
@@ -268,7 +271,7 @@ namespace TORVAVIK.Win.Controls
                 {
                     if (rightColumn < sp.MaxColumns - 1)
                     {
-                        sp.RemoveColumn(rightColumn + 1, sp.MaxColumns - rightColumn, false);
+                        sp.RemoveColumn(rightColumn + 1, sp.MaxColumns - rightColumn - 1, false);
                     }
                 }
                 if (leftColumn > 0)
@@ -478,23 +481,21 @@ namespace TORVAVIK.Win.Controls
                 // The cell value is taken as the selected item index; a negative index returns
                 // null.
                 int SupComboValue = UtilNumber.ToInt(this[column, row].Value);
-                using (SuperiorComboEditor sEditor = (SuperiorComboEditor)this[column, row].Editor)
+                SuperiorComboEditor sEditor = (SuperiorComboEditor)this[column, row].Editor;
+                if (SupComboValue > -1 && sEditor.Items[SupComboValue] != null)
                 {
-                    if (SupComboValue > -1 && sEditor.Items[SupComboValue] != null)
+                    // Any target other than Description or Content returns the item's Value.
+                    if (targetMember == TargetMember.Description)
                     {
-                        // Any target other than Description or Content returns the item's Value.
-                        if (targetMember == TargetMember.Description)
-                        {
-                            rt = sEditor.Items[SupComboValue].Description;
-                        }
-                        else if (targetMember == TargetMember.Content)
-                        {
-                            rt = sEditor.Items[SupComboValue].Content;
-                        }
-                        else
-                        {
-                            rt = sEditor.Items[SupComboValue].Value;
-                        }
+                        rt = sEditor.Items[SupComboValue].Description;
+                    }
+                    else if (targetMember == TargetMember.Content)
+                    {
+                        rt = sEditor.Items[SupComboValue].Content;
+                    }
+                    else
+                    {
+                        rt = sEditor.Items[SupComboValue].Value;
                     }
                 }
             }
@@ -526,21 +527,19 @@ namespace TORVAVIK.Win.Controls
             // which selects the first item rather than clearing the cell.
             if (this[column, row].Editor.GetType() == typeof(SuperiorComboEditor))
             {
-                using (SuperiorComboEditor sEditor = (SuperiorComboEditor)this[column, row].Editor)
+                SuperiorComboEditor sEditor = (SuperiorComboEditor)this[column, row].Editor;
+                int i = sEditor.FindStringExact(value, -1, targetMember);
+                if (i == -1)
+                    this[column, row].Value = 0;
+                else
                 {
-                    int i = sEditor.FindStringExact(value, -1, targetMember);
-                    if (i == -1)
-                        this[column, row].Value = 0;
-                    else
+                    try
                     {
-                        try
-                        {
-                            this[column, row].Value = i;
-                        }
-                        finally
-                        {
-                            this[column, row].Value = i;
-                        }
+                        this[column, row].Value = i;
+                    }
+                    finally
+                    {
+                        this[column, row].Value = i;
                     }
                 }
             }
@@ -619,20 +618,18 @@ namespace TORVAVIK.Win.Controls
         public static TextEditor GetTextEditor(bool multiLine, bool wordWrap, int maxLength, bool lengthAsByte, string format
             , AllowSpace allowSpace)
         {
-            using (TextEditor textEditor = new TextEditor())
+            TextEditor textEditor = new TextEditor();
+            textEditor.MultiLine = multiLine;
+            textEditor.WordWrap = wordWrap;
+            textEditor.MaxLength = maxLength;
+            textEditor.LengthAsByte = lengthAsByte;
+            // A null or empty format leaves the editor's default format.
+            if (format != null && format.Length > 0)
             {
-                textEditor.MultiLine = multiLine;
-                textEditor.WordWrap = wordWrap;
-                textEditor.MaxLength = maxLength;
-                textEditor.LengthAsByte = lengthAsByte;
-                // A null or empty format leaves the editor's default format.
-                if (format != null && format.Length > 0)
-                {
-                    textEditor.Format = format;
-                }
-                textEditor.AllowSpace = allowSpace;
-                return textEditor;
+                textEditor.Format = format;
             }
+            textEditor.AllowSpace = allowSpace;
+            return textEditor;
         }
         /// <summary>
         /// スプレッドの指定した列にテキストエディタを設定します
@@ -757,18 +754,16 @@ namespace TORVAVIK.Win.Controls
         /// <returns>マスクエディタ</returns>
         public static MaskEditor GetMaskEditor(string pattern, string nullString, string nonFocusNull, HighlightText highlightText, string promptChar)
         {
-            using (MaskEditor maskEditor = new MaskEditor())
+            MaskEditor maskEditor = new MaskEditor();
+            maskEditor.Format = new GrapeCity.Win.ElTabelle.Editors.MaskFormat(pattern, nullString, nonFocusNull);
+            maskEditor.HighlightText = highlightText;
+            // The prompt character is set only when exactly one character is given; null or
+            // longer keeps the editor default.
+            if (promptChar != null && promptChar.Length == 1)
             {
-                maskEditor.Format = new GrapeCity.Win.ElTabelle.Editors.MaskFormat(pattern, nullString, nonFocusNull);
-                maskEditor.HighlightText = highlightText;
-                // The prompt character is set only when exactly one character is given; null or
-                // longer keeps the editor default.
-                if (promptChar != null && promptChar.Length == 1)
-                {
-                    maskEditor.PromptChar = promptChar.ToCharArray()[0];
-                }
-                return maskEditor;
+                maskEditor.PromptChar = promptChar.ToCharArray()[0];
             }
+            return maskEditor;
         }
 
         /// <summary>
@@ -830,17 +825,15 @@ namespace TORVAVIK.Win.Controls
         public static NumberEditor GetNumberEditor(string digit, string positivePrefix, string positiveSuffix
             , string negativePrefix, string negativeSuffix, string zeroStr, string nullStr, decimal minValue, decimal maxValue)
         {
-            using (NumberEditor numberEditor = new NumberEditor())
-            {
-                numberEditor.Format =
-                    new NumberFormat(digit, positivePrefix, positiveSuffix,
-                        negativePrefix, negativeSuffix, zeroStr, nullStr);
-                // The same format object is used for display, so editing and display look alike.
-                numberEditor.DisplayFormat = numberEditor.Format;
-                numberEditor.MinValue = minValue;
-                numberEditor.MaxValue = maxValue;
-                return numberEditor;
-            }
+            NumberEditor numberEditor = new NumberEditor();
+            numberEditor.Format =
+                new NumberFormat(digit, positivePrefix, positiveSuffix,
+                    negativePrefix, negativeSuffix, zeroStr, nullStr);
+            // The same format object is used for display, so editing and display look alike.
+            numberEditor.DisplayFormat = numberEditor.Format;
+            numberEditor.MinValue = minValue;
+            numberEditor.MaxValue = maxValue;
+            return numberEditor;
         }
         /// <summary>
         /// スプレッドの指定した列を数値入力特化型にします。
@@ -882,12 +875,10 @@ namespace TORVAVIK.Win.Controls
         /// <returns>ラベルエディタ</returns>
         public static LabelEditor GetLabelEditor(bool wordWrap, bool useAmpersand)
         {
-            using (LabelEditor labelEditor = new LabelEditor())
-            {
-                labelEditor.WordWrap = wordWrap;
-                labelEditor.UseAmpersand = useAmpersand;
-                return labelEditor;
-            }
+            LabelEditor labelEditor = new LabelEditor();
+            labelEditor.WordWrap = wordWrap;
+            labelEditor.UseAmpersand = useAmpersand;
+            return labelEditor;
         }
         /// <summary>
         /// スプレッドの指定した列にラベルエディタを設定します。
@@ -921,19 +912,17 @@ namespace TORVAVIK.Win.Controls
         /// <returns>スーパーコンボエディタ</returns>
         public static SuperiorComboEditor GetSuperiorComboEditor(bool editable, List<ComboItem> comboItem)
         {
-            using (SuperiorComboEditor superiorComboEditor = new SuperiorComboEditor())
+            SuperiorComboEditor superiorComboEditor = new SuperiorComboEditor();
+            superiorComboEditor.Editable = editable;
+            // Items are added in list order; a null list throws here.
+            if (comboItem.Count > 0)
             {
-                superiorComboEditor.Editable = editable;
-                // Items are added in list order; a null list throws here.
-                if (comboItem.Count > 0)
+                foreach (ComboItem value in comboItem)
                 {
-                    foreach (ComboItem value in comboItem)
-                    {
-                        superiorComboEditor.Items.Add(value);
-                    }
+                    superiorComboEditor.Items.Add(value);
                 }
-                return superiorComboEditor;
             }
+            return superiorComboEditor;
         }
         /// <summary>
         /// スプレッドの指定した列にスーパーコンボエディタを設定します。
@@ -975,14 +964,12 @@ namespace TORVAVIK.Win.Controls
         /// <returns>日付エディタ</returns>
         public static DateEditor GetDateEditor(string pattern, string nullString, string emptyEras, Visibility showDropDown)
         {
-            using (DateEditor dateEditor = new DateEditor())
-            {
-                // The same pattern and null string are used for both editing and display.
-                dateEditor.Format = new DateFormat(pattern, nullString, emptyEras);
-                dateEditor.DisplayFormat = new DateDisplayFormat(pattern, nullString, emptyEras);
-                dateEditor.ShowDropDown = showDropDown;
-                return dateEditor;
-            }
+            DateEditor dateEditor = new DateEditor();
+            // The same pattern and null string are used for both editing and display.
+            dateEditor.Format = new DateFormat(pattern, nullString, emptyEras);
+            dateEditor.DisplayFormat = new DateDisplayFormat(pattern, nullString, emptyEras);
+            dateEditor.ShowDropDown = showDropDown;
+            return dateEditor;
         }
         /// <summary>
         /// スプレッドの指定した列に日付エディタを設定します
@@ -1114,24 +1101,22 @@ namespace TORVAVIK.Win.Controls
         /// <returns>画像エディタ</returns>
         public static ImageEditor GetImageEditor(ImageDisplayMode displayMode, bool maintainScale, string filePath)
         {
-            using (ImageEditor imageEditor = new ImageEditor())
+            ImageEditor imageEditor = new ImageEditor();
+            imageEditor.DisplayMode = displayMode;
+            imageEditor.MaintainScale = maintainScale;
+            // The image is loaded only when the path is non-empty and the file exists;
+            // otherwise the editor has no image.
+            if (filePath != null && filePath.Length > 0 && System.IO.File.Exists(filePath))
             {
-                imageEditor.DisplayMode = displayMode;
-                imageEditor.MaintainScale = maintainScale;
-                // The image is loaded only when the path is non-empty and the file exists;
-                // otherwise the editor has no image.
-                if (filePath != null && filePath.Length > 0 && System.IO.File.Exists(filePath))
-                {
-                    // The Bitmap is created from the file path and keeps that file open for as
-                    // long as it lives.
-                    imageEditor.Image = new Bitmap(filePath);
-                }
-                else
-                {
-                    imageEditor.Image = null;
-                }
-                return imageEditor;
+                // The Bitmap is created from the file path and keeps that file open for as
+                // long as it lives.
+                imageEditor.Image = new Bitmap(filePath);
             }
+            else
+            {
+                imageEditor.Image = null;
+            }
+            return imageEditor;
         }
         /// <summary>
         /// スプレッドの指定した列に画像エディタを設定します

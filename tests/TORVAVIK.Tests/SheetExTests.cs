@@ -108,11 +108,11 @@ namespace TORVAVIK.Tests
 		}
 
 		[Fact]
-		public void ExcelSaveWritesTheVisibleColumnsWithTheirCaptions()
+		public void ExcelSaveWritesTheVisibleColumnsUpToTheRightLimitWithTheirCaptions()
 		{
 			string folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
 			Directory.CreateDirectory(folder);
-			sheet.MaxColumns = 3;
+			sheet.MaxColumns = 4;
 			sheet.MaxRows = 2;
 			sheet.SetColumn(0, "Code", 50);
 			sheet.SetColumn(1, "Secret", 50, Color.White, true);
@@ -121,9 +121,10 @@ namespace TORVAVIK.Tests
 			sheet[0, 0].Text = "001";
 			sheet[1, 0].Text = "hidden";
 			sheet[2, 0].Value = "1234";
+			sheet[3, 0].Text = "right of the limit";
 			try
 			{
-				sheet.SaveXlsFileEx(folder, "list.xls", Color.Black, true, Color.White, Color.Navy, 0, 0, false, "Sheet");
+				sheet.SaveXlsFileEx(folder, "list.xls", Color.Black, true, Color.White, Color.Navy, 0, 2, false, "Sheet");
 			}
 			catch (Win32Exception)
 			{

@@ -17,7 +17,7 @@ namespace GrapeCity.Win.ElTabelle.Editors
     /// <summary>Common base of the cell editors: turns what code or the user gives a cell into its value and back.</summary>
     public abstract class EditorBase : IDisposable
     {
-        // SheetEx hands editors out of using blocks, so Dispose must leave them working.
+        // An editor holds nothing to release here.
         public void Dispose() { }
         internal virtual object ToValue(object value) { return value; }
         internal virtual string ToText(object value) { return value == null ? "" : value.ToString(); }

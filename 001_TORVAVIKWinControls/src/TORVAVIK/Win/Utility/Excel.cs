@@ -2377,6 +2377,7 @@ namespace TORVAVIK.Win.Utility
 			}
 			finally
 			{
+				ReleaseComObject( hPageBreaks );
 				ReleaseComObject( range );
 			}
 		}
