@@ -1163,8 +1163,12 @@ Public Class frmREG501
         Dim intY As Integer = 0
         Dim intCnt As Integer = 0
         Try
-            ' Existing labels are removed so that rebuilding after a list edit does not duplicate
-            ' them.
+            ' Existing labels are released with their fonts and removed, so that rebuilding after a
+            ' list edit does not duplicate them.
+            For Each ctl As Control In obj.Controls.Cast(Of Control).ToArray()
+                ctl.Dispose()
+                ctl.Font.Dispose()
+            Next
             obj.Controls.Clear()
             intX = 12 '左余白
             ' Four fixed totals sit at y 12, 40, 68 and 96, then one row per attendance type from

@@ -163,6 +163,9 @@ Public NotInheritable Class frmSYS005
     ''' -----------------------------------------------------------------------------
     Private Sub imgLogoPictureBox_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles imgLogoPictureBox.DoubleClick
 
+        ' A logo that is already bouncing keeps its one thread, the one FormClosing stops.
+        If workerThread IsNot Nothing AndAlso workerThread.IsAlive Then Exit Sub
+
         ' 現在の位置とサイズを記録する
         Me.picLeft = imgLogoPictureBox.Left
         Me.picTop = imgLogoPictureBox.Top
@@ -204,9 +207,9 @@ Public NotInheritable Class frmSYS005
                     dx = r.[Next](1, 10)
                 End If
 
-                If (picLeft + picWidth > Me.Width) Then
-                    ' Past the right edge, this forces a leftward step of -10 to -2. Me.Width is
-                    ' the outer form width, including the border.
+                If (picLeft + picWidth > Me.ClientSize.Width) Then
+                    ' Past the right edge, this forces a leftward step of -10 to -2. The limits
+                    ' are the client area, inside the title bar and borders.
                     dx = r.[Next](-10, -1)
                 End If
 
@@ -214,7 +217,7 @@ Public NotInheritable Class frmSYS005
                     dy = r.[Next](1, 10)
                 End If
 
-                If (picTop + picHeight > Me.Height) Then
+                If (picTop + picHeight > Me.ClientSize.Height) Then
                     dy = r.[Next](-10, -1)
                 End If
 

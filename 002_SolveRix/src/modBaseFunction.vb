@@ -146,7 +146,7 @@ Public Module modBaseFunction
                 objControl.Visible = blnVisible
 
                 If objControl.HasChildren = True Then
-                    Call G_fncClearControl(objControl)
+                    Call G_fncControlVisible(objControl, blnVisible)
                 End If
             Next
 
@@ -1451,7 +1451,7 @@ Public Module modBaseFunction
             ' Right-hand columns are removed before left-hand ones, so intRightColumn still counts
             ' from the original first column. A value of 0 or less leaves that side untouched.
             If intRightColumn > 0 AndAlso intRightColumn < eshOutput.MaxColumns - 1 Then
-                eshOutput.RemoveColumn(intRightColumn + 1, eshOutput.MaxColumns - intRightColumn, False)
+                eshOutput.RemoveColumn(intRightColumn + 1, eshOutput.MaxColumns - intRightColumn - 1, False)
             End If
             If intLeftColumn > 0 AndAlso intLeftColumn <= eshOutput.MaxColumns - 1 Then
                 eshOutput.RemoveColumn(0, intLeftColumn, False)
@@ -2029,7 +2029,7 @@ Public Module modBaseFunction
 
             End If
 
-            G_fncCreateCalendar = False
+            G_fncCreateCalendar = True
 
         Catch ex As Exception
             Throw

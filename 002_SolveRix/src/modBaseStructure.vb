@@ -297,11 +297,16 @@ Public Module modBaseStructure
             strNameNm = ""
             strSubCodeNm = ""
             strSubNameNm = ""
+            strClassCodeNm = ""
+            strClassNameNm = ""
             strTableNm = ""
+            strSubTableNm = ""
             strCodeColNm = ""
             strNameColNm = ""
             strSubCodeColNm = ""
             strSubNameColNm = ""
+            strClassCodeColNm = ""
+            strClassNameColNm = ""
             ' Unlike the other flags here, the cleared value is True.
             blnDelFlg = True
             strDefWhere = ""

@@ -41,13 +41,13 @@ Public Class CalendarTests
 
     <Fact>
     Public Sub CreateCalendar_FillsBMT012FromLastMonthOnce()
-        G_fncCreateCalendar()
+        Assert.True(G_fncCreateCalendar())
         Dim rows = CInt(G_objDbClient.ExecuteScalar("SELECT COUNT(*) FROM BMT012"))
         Assert.True(rows > 3650, rows & " rows")
         Dim first = Today.AddDays(1 - Today.Day).AddMonths(-1)
         Assert.Equal(first, CDate(G_objDbClient.ExecuteScalar("SELECT MIN(HOLIDAY) FROM BMT012")))
 
-        G_fncCreateCalendar()
+        Assert.True(G_fncCreateCalendar())
         Assert.Equal(rows, CInt(G_objDbClient.ExecuteScalar("SELECT COUNT(*) FROM BMT012")))
     End Sub
 End Class
@@ -65,6 +65,32 @@ Public Class MainWindowTests
             main.txtSearch.SelectedIndex = main.txtSearch.FindStringExact("ISJexインターフェース")    ' chosen from the list
             main.GetType().GetMethod("txtSearch_Select", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {main.txtSearch, New KeyEventArgs(Keys.Enter)})
             Assert.Single(dialogs.Forms.OfType(Of frmSYS902)())
+        End Using
+    End Sub
+End Class
+
+''' <summary>The About screen (frmSYS005): a double-click on the logo sets it bouncing.</summary>
+Public Class AboutTests
+    Implements IClassFixture(Of FreshDatabase)
+
+    <Fact>
+    Public Sub LogoDoubleClickedTwice_BouncesInOneThread_ThatClosingStops()
+        Dim worker = GetType(frmSYS005).GetField("workerThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Using frm As New frmSYS005
+            frm.Show()
+            Dim start = frm.imgLogoPictureBox.Location
+            DialogWatcher.Raise(frm, "imgLogoPictureBox_DoubleClick")
+            Dim bouncing = CType(worker.GetValue(frm), Threading.Thread)
+            For i = 1 To 10
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Next
+            Assert.NotEqual(start, frm.imgLogoPictureBox.Location)
+
+            DialogWatcher.Raise(frm, "imgLogoPictureBox_DoubleClick")
+            Assert.Same(bouncing, worker.GetValue(frm))
+            frm.Close()
+            Assert.True(bouncing.Join(1000))
         End Using
     End Sub
 End Class
