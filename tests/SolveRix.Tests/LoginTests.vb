@@ -92,5 +92,6 @@ Public Class AboutTests
             frm.Close()
             Assert.True(bouncing.Join(1000))
         End Using
+        Application.DoEvents()              ' a step the stopped thread had already queued runs here, not in the next test's dialog
     End Sub
 End Class
