@@ -86,7 +86,7 @@ namespace TORVAVIK.Win.Controls
         /// <summary>
         /// オートソート時にタイトルに挿入する文字の列挙型。
         /// </summary>
-        public enum SrotStrings
+        public enum SortStrings
         {
             /// <summary>
             /// 先頭
@@ -106,17 +106,17 @@ namespace TORVAVIK.Win.Controls
             DownString
         }
 
-        private SrotStrings srotString = SheetEx.SrotStrings.Right;
+        private SortStrings sortString = SheetEx.SortStrings.Right;
         /// <summary>
         /// ソートした際にタイトルに挿入する文字を表す列挙型を操作する手続き。
         /// </summary>
-        /// <value>The srot string.</value>
-        public SrotStrings SrotString
+        /// <value>The sort string.</value>
+        public SortStrings SortString
         {
-            get { return this.srotString; }
+            get { return this.sortString; }
             set
             {
-                this.srotString = value;
+                this.sortString = value;
             }
         }
         #endregion
@@ -186,7 +186,7 @@ namespace TORVAVIK.Win.Controls
                 // Padding keeps the caption visually centred against the mark. For example, with
                 // Left and caption "Name" sorted ascending the header becomes "▼ Name   ". The
                 // Trim in the loop above removes this padding on the next click.
-                if (this.srotString == SrotStrings.Left)
+                if (this.sortString == SortStrings.Left)
                     this.ColumnHeaders[e.Column].Value = AscDesc + " " + this.ColumnHeaders[e.Column].Value.ToString() + "   ";
                 else
                     this.ColumnHeaders[e.Column].Value = "   " + this.ColumnHeaders[e.Column].Value.ToString() + " " + AscDesc;

@@ -120,7 +120,7 @@ Partial Class frmLST000
         Me.eshList.Size = New System.Drawing.Size(496, 184)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.ArworString
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.ArworString
         Me.eshList.TabIndex = 1
         '
         'grpSrc
@@ -230,7 +230,7 @@ Partial Class frmLST000
         Me.eshSubList.Size = New System.Drawing.Size(496, 184)
         Me.eshSubList.SortAscString = "▲"
         Me.eshSubList.SortDescString = "▼"
-        Me.eshSubList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.ArworString
+        Me.eshSubList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.ArworString
         Me.eshSubList.TabIndex = 2
         '
         'frmLST000

@@ -124,7 +124,7 @@ Partial Class frmMST001
         Me.eshList.Size = New System.Drawing.Size(760, 424)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.Japanese
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.Japanese
         Me.eshList.TabIndex = 0
         '
         'frmMST001

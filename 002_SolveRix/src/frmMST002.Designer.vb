@@ -230,7 +230,7 @@ Partial Class frmMST002
         Me.eshList.Size = New System.Drawing.Size(552, 344)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.Original
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.Original
         Me.eshList.TabIndex = 4
         '
         'LabelEx1

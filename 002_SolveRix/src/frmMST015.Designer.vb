@@ -44,7 +44,7 @@ Partial Class frmMST015
         Me.eshList.Size = New System.Drawing.Size(408, 328)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.FullWidthCharacter
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.FullWidthCharacter
         Me.eshList.TabIndex = 0
         '
         'pnlRunButton

@@ -470,7 +470,7 @@ Partial Class frmREG501
         Me.eshList.Size = New System.Drawing.Size(764, 472)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.Upper_and_Lower_Triangle
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.Upper_and_Lower_Triangle
         Me.eshList.TabIndex = 6
         '
         'lblPeriodTitle

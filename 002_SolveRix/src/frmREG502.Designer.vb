@@ -152,7 +152,7 @@ Partial Class frmREG502
         Me.eshList.Size = New System.Drawing.Size(752, 376)
         Me.eshList.SortAscString = "▲"
         Me.eshList.SortDescString = "▼"
-        Me.eshList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.CodeName
+        Me.eshList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.CodeName
         Me.eshList.TabIndex = 6
         '
         'idaDispDay
@@ -294,7 +294,7 @@ Partial Class frmREG502
         Me.eshClip.Size = New System.Drawing.Size(752, 384)
         Me.eshClip.SortAscString = "▲"
         Me.eshClip.SortDescString = "▼"
-        Me.eshClip.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.CodeName
+        Me.eshClip.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.CodeName
         Me.eshClip.TabIndex = 137
         '
         'frmREG502

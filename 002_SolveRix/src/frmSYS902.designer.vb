@@ -309,7 +309,7 @@ Partial Class frmSYS902
         Me.eshEstList.Size = New System.Drawing.Size(520, 376)
         Me.eshEstList.SortAscString = "▲"
         Me.eshEstList.SortDescString = "▼"
-        Me.eshEstList.SrotString = TORVAVIK.Win.Controls.SheetEx.SrotStrings.DownString
+        Me.eshEstList.SortString = TORVAVIK.Win.Controls.SheetEx.SortStrings.DownString
         Me.eshEstList.TabIndex = 10
         '
         'idaDtTo
