@@ -484,7 +484,7 @@ namespace TORVAVIK.Win.Utility
 		}
 		#endregion デストラクタ
 
-		#region Aplication
+		#region Application
 
 		/// <summary>
 		/// 新しいブックを作成します。
@@ -712,7 +712,7 @@ namespace TORVAVIK.Win.Utility
 				return false;
 			}
 		}
-		#endregion Aplication
+		#endregion Application
 
 		#region PageSetup
 
@@ -1005,8 +1005,8 @@ namespace TORVAVIK.Win.Utility
 				columns = typeWorkSheet.InvokeMember( "Columns", BindingFlags.GetProperty, null, workSheet, new object[]{range} );
 				Type typeColumns = Type.GetTypeFromHandle( Type.GetTypeHandle( columns ) );
 				entireColumn = typeWorkSheet.InvokeMember( "EntireColumn", BindingFlags.GetProperty, null, columns, null );
-				Type typeEnitreColumn = Type.GetTypeFromHandle( Type.GetTypeHandle( entireColumn ) );
-				typeEnitreColumn.InvokeMember( "AutoFit", BindingFlags.InvokeMethod, null, columns, null );
+				Type typeEntireColumn = Type.GetTypeFromHandle( Type.GetTypeHandle( entireColumn ) );
+				typeEntireColumn.InvokeMember( "AutoFit", BindingFlags.InvokeMethod, null, columns, null );
 				if( fix )
 				{
 					// Reading back the width after AutoFit and writing it again makes it an
@@ -2363,7 +2363,6 @@ namespace TORVAVIK.Win.Utility
 			try
 			{
 				range = typeWorkSheet.InvokeMember("Range", BindingFlags.GetProperty, null, workSheet, new object[]{rangeString});
-				Type typeCells = Type.GetTypeFromHandle( Type.GetTypeHandle( range ) );
 				hPageBreaks = typeWorkSheet.InvokeMember( "HPageBreaks", BindingFlags.GetProperty, null, workSheet, null );
 				Type typeHPageBreaks = Type.GetTypeFromHandle( Type.GetTypeHandle( hPageBreaks ) );
 				// HPageBreaks.Add puts the break above the row of the given cell.
@@ -2513,7 +2512,7 @@ namespace TORVAVIK.Win.Utility
 		/// <returns></returns>
 		public string ToAlphabet( int columnIndex )
 		{
-			string alpahbet = "";
+			string alphabet = "";
 			try
 			{
 				// Zero or a negative index yields an empty string and no exception.
@@ -2529,15 +2528,15 @@ namespace TORVAVIK.Win.Utility
 						column = 26;
 					}
 					// Adding 64 maps 1 to 26 onto 'A' (65) through 'Z' (90).
-					alpahbet = ( ( char )( column + 64 ) ).ToString();
+					alphabet = ( ( char )( column + 64 ) ).ToString();
 					// column is never above 26, so this holds for every columnIndex above 26, and
 					// the higher digits are built by recursion.
 					if( column != columnIndex )
 					{
-						alpahbet = ToAlphabet( ( columnIndex - column ) / 26 ) + alpahbet;
+						alphabet = ToAlphabet( ( columnIndex - column ) / 26 ) + alphabet;
 					}
 				}
-				return alpahbet;
+				return alphabet;
 			}
 			catch( Exception ex )
 			{
