@@ -80,14 +80,11 @@ namespace TORVAVIK.Win.Controls
         public string ToSql(SqlDateMember sqlDateMember)
         {
             string result = " NULL ";
-            DateTime prev = DateTime.MinValue;
 
             if (this.Value != null)
             {
-                // BaseDate is the DateTime passed to UtilDate.ToSql. prev keeps DateTime.MinValue
-                // only when the value is null, and then it goes unused.
-                prev = this.Value.BaseDate;
-                result = UtilDate.ToSql(prev, sqlDateMember);
+                // BaseDate is the DateTime passed to UtilDate.ToSql.
+                result = UtilDate.ToSql(this.Value.BaseDate, sqlDateMember);
             }
             return result;
         }
@@ -100,14 +97,12 @@ namespace TORVAVIK.Win.Controls
         public string ToSql(int sqlDateMember)
         {
             string result = " NULL ";
-            DateTime prev = DateTime.MinValue;
 
             if (this.Value != null)
             {
-                prev = this.Value.BaseDate;
                 // This overload takes the format as an int and passes it through as is, for
                 // callers that do not hold the enum.
-                result = UtilDate.ToSql(prev, sqlDateMember);
+                result = UtilDate.ToSql(this.Value.BaseDate, sqlDateMember);
             }
             return result;
         }

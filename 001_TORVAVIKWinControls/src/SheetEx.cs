@@ -456,11 +456,7 @@ namespace TORVAVIK.Win.Controls
         /// <remarks>項目の追加</remarks>
         public static int SetItem(ComboBoxEditor comboBoxEditor, object content)
         {
-            int index = -1;
-
-            index = comboBoxEditor.Items.Add(content);
-
-            return index;
+            return comboBoxEditor.Items.Add(content);
         }
 
         /// <summary>
