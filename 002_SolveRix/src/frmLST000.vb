@@ -492,14 +492,14 @@ Public Class frmLST000
             If Me.iedCode.Text <> "" Then
                 '検索条件 コード
                 objSBSql.Append(strWhere).Append(P_stcMasterInfo.strCodeColNm)
-                objSBSql.Append(" LIKE ").Append(Me.iedCode.ToSql(1))
+                objSBSql.Append(" LIKE ").Append(Me.iedCode.ToSql(SqlStringMember.Match))
                 strWhere = " AND "
             End If
 
             If Me.iedName.Text <> "" Then
                 '検索条件 名称
                 objSBSql.Append(strWhere).Append(P_stcMasterInfo.strNameColNm)
-                objSBSql.Append(" LIKE ").Append(Me.iedName.ToSql(3))
+                objSBSql.Append(" LIKE ").Append(Me.iedName.ToSql(SqlStringMember.Contain))
                 strWhere = " AND "
             End If
 

@@ -356,10 +356,10 @@ Partial Public Class frmMST001
                 End If
 
                 ' 999チェック
-                If eshList(LIST_COL_NO.USER_CD, intRow).Text.CompareTo("999") = 0 Then
+                If eshList(LIST_COL_NO.USER_CD, intRow).Text.CompareTo(G_ADMIN_USER_CD) = 0 Then
                     ' 999 stays in the table through every save, so a grid row with 999 would sit
                     ' beside the kept one.
-                    strMessage = eshList.ColumnHeaders(LIST_COL_NO.USER_CD, 0).Value & "に " & "999" & " は" & "登録できません。"
+                    strMessage = eshList.ColumnHeaders(LIST_COL_NO.USER_CD, 0).Value & "に " & G_ADMIN_USER_CD & " は" & "登録できません。"
                     G_fncMsgBox(strMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Application.Info.Title)
                     eshList.ActivePosition = New GrapeCity.Win.ElTabelle.Position(LIST_COL_NO.USER_CD, intRow)
                     eshList.Focus()
@@ -398,7 +398,7 @@ Partial Public Class frmMST001
             Dim lstUserCd As New List(Of String)
             ' 999 never appears in the grid, so it is seeded here. A signed-in user with code 999
             ' therefore passes this check.
-            lstUserCd.Add("999")
+            lstUserCd.Add(G_ADMIN_USER_CD)
             For intRow = 0 To eshList.MaxRows - 1
                 ' 空行は除外
                 If eshList(LIST_COL_NO.USER_CD, intRow).Text.CompareTo(String.Empty) = 0 AndAlso _
@@ -655,7 +655,7 @@ Partial Public Class frmMST001
 
             ' Code 999 is kept out of the grid and out of the delete, so that row survives every
             ' save untouched.
-            strSQL.Append(vbNewLine).Append("WHERE BMT001.USER_CD <> ").Append(UtilString.ToSql("999"))
+            strSQL.Append(vbNewLine).Append("WHERE BMT001.USER_CD <> ").Append(UtilString.ToSql(G_ADMIN_USER_CD))
 
             ' USER_CD sorts first, so USER_NM_KANA only orders rows that share a code.
             strSQL.Append(vbNewLine).Append("ORDER BY BMT001.USER_CD, BMT001.USER_NM_KANA")
@@ -702,7 +702,7 @@ Partial Public Class frmMST001
             ' Every row except code 999 is deleted. P_fncInsert is the only caller, and it runs
             ' inside the transaction opened in btnReg_Click, so a failed insert rolls this delete
             ' back as well.
-            strSQL.Append(vbNewLine).Append("WHERE BMT001.USER_CD <> ").Append(UtilString.ToSql("999"))
+            strSQL.Append(vbNewLine).Append("WHERE BMT001.USER_CD <> ").Append(UtilString.ToSql(G_ADMIN_USER_CD))
 
             G_objDbClient.ExecuteNonQuery(strSQL.ToString)
 

@@ -6,8 +6,7 @@ Partial Public Class frmMST002
     ''' <summary>リスト列</summary>
     Private Enum LIST_COL_NO
         ''' <summary>
-        ''' Members are sheet column indexes. The Resize handler and P_fncClear use the literals 0,
-        ''' 1 and 2, which must stay in step with SECTION_CD, SECTION_NM and SECTION_NM_S.
+        ''' Members are sheet column indexes.
         ''' </summary>
         SECTION_CD                  ' 部門コード
         SECTION_NM                  ' 部門名
@@ -129,9 +128,9 @@ Partial Public Class frmMST002
 
             ' These widths repeat the ones given in SetColumn (68, 100, 80). The MEMO column is
             ' not set here because it is the last column and AutoExtendLastColumn is on.
-            eshList.Columns(0).Width = 68
-            eshList.Columns(1).Width = 100
-            eshList.Columns(2).Width = 80
+            eshList.Columns(LIST_COL_NO.SECTION_CD).Width = 68
+            eshList.Columns(LIST_COL_NO.SECTION_NM).Width = 100
+            eshList.Columns(LIST_COL_NO.SECTION_NM_S).Width = 80
         Catch ex As Exception
             MsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & _
                 "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
@@ -692,8 +691,7 @@ Partial Public Class frmMST002
         Try
 
             ' enterキーを押すと右に移動
-            Dim shokutu() As Integer = New Integer(0) {12}
-            eshSheet.ShortCuts.Add(Keys.Enter, shokutu)
+            eshSheet.ShortCuts.Add(Keys.Enter, New Integer() {GrapeCity.Win.ElTabelle.Command.LastFromCell})
 
             ' 入力データの全選択
             eshSheet.HighlightEditText = True
@@ -807,17 +805,17 @@ Partial Public Class frmMST002
             If bytMode = MASTER_MODE.INSERT Then
                 eshList.EditType = EditType.Default
                 eshList.ViewMode = ViewMode.Default
-                eshList.Columns(0).BackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
-                eshList.Columns(1).BackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
-                eshList.Columns(0).DisabledBackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
-                eshList.Columns(1).DisabledBackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
+                eshList.Columns(LIST_COL_NO.SECTION_CD).BackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
+                eshList.Columns(LIST_COL_NO.SECTION_NM).BackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
+                eshList.Columns(LIST_COL_NO.SECTION_CD).DisabledBackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
+                eshList.Columns(LIST_COL_NO.SECTION_NM).DisabledBackColor = modBaseVariable.G_stcUserInfo.objSheetNeedColor
             Else
                 eshList.EditType = EditType.ReadOnly
                 eshList.ViewMode = ViewMode.Row
-                eshList.Columns(0).BackColor = SystemColors.Window
-                eshList.Columns(1).BackColor = SystemColors.Window
-                eshList.Columns(0).DisabledBackColor = SystemColors.Window
-                eshList.Columns(1).DisabledBackColor = SystemColors.Window
+                eshList.Columns(LIST_COL_NO.SECTION_CD).BackColor = SystemColors.Window
+                eshList.Columns(LIST_COL_NO.SECTION_NM).BackColor = SystemColors.Window
+                eshList.Columns(LIST_COL_NO.SECTION_CD).DisabledBackColor = SystemColors.Window
+                eshList.Columns(LIST_COL_NO.SECTION_NM).DisabledBackColor = SystemColors.Window
             End If
             ' 検索項目
             iedSectionCd.Enabled = (bytMode = MASTER_MODE.REFERENCE)
@@ -1179,8 +1177,8 @@ Partial Public Class frmMST002
 
             ' クリックされた行の値をコピー
             eshList.Copy( _
-                New GrapeCity.Win.ElTabelle.Range(0, e.Row, LIST_COL_NO.MEMO, e.Row) _
-                , New GrapeCity.Win.ElTabelle.Position(0, intRow) _
+                New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.SECTION_CD, e.Row, LIST_COL_NO.MEMO, e.Row) _
+                , New GrapeCity.Win.ElTabelle.Position(LIST_COL_NO.SECTION_CD, intRow) _
                 , GrapeCity.Win.ElTabelle.DataTransferMode.All)
 
             ' データ変更

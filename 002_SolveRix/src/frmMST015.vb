@@ -72,7 +72,7 @@ Public Class frmMST015
 
         Try
             'フォーム情報の設定
-            Me.eshList.SetBorder(New GrapeCity.Win.ElTabelle.Range("*:*"), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, 7), CType(63, GrapeCity.Win.ElTabelle.Borders))
+            Me.eshList.SetBorder(New GrapeCity.Win.ElTabelle.Range("*:*"), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, 7), GrapeCity.Win.ElTabelle.Borders.All)
             '画面を表示する
             Call P_fncDisp()
 
@@ -181,8 +181,7 @@ Public Class frmMST015
                 End If
             End If
             If intNewRow > -1 Then
-                ' Column 0 is the same column as LIST_COL_NO.VALUE1.
-                eshList.Item(0, intNewRow).Text = strSave
+                eshList.Item(LIST_COL_NO.VALUE1, intNewRow).Text = strSave
                 eshList.ActivePosition = New GrapeCity.Win.ElTabelle.Position(eshList.ActivePosition.Column, intNewRow)
             End If
             ' The list is marked changed even when no row moved.

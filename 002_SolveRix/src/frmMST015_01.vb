@@ -46,7 +46,7 @@ Public Class frmMST015_01
     Private Sub frmMST015_01_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
-            Me.eshList.SetBorder(New GrapeCity.Win.ElTabelle.Range("*:*"), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, 7), CType(63, GrapeCity.Win.ElTabelle.Borders))
+            Me.eshList.SetBorder(New GrapeCity.Win.ElTabelle.Range("*:*"), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, 7), GrapeCity.Win.ElTabelle.Borders.All)
             '画面を表示する
             Call P_fncDisp()
 

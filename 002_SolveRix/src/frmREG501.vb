@@ -18,8 +18,7 @@ Public Class frmREG501
     '列定義
     Private Enum LIST_COL_NO
         ''' <summary>
-        ''' The order matters: the save check loops from START_TIME to WORK_TIME, and
-        ''' P_fncDispMonthList uses the same positions as literal numbers.
+        ''' The order matters: the save check loops from START_TIME to WORK_TIME.
         ''' </summary>
         WORK_DT = 0
         DAY = 1
@@ -723,7 +722,7 @@ Public Class frmREG501
             Using frmObj As New frmLST000
 
                 With frmObj
-                    strRtn = .F_fncShow(1, "", "", "", False)
+                    strRtn = .F_fncShow(MASTER_NO.USER, "", "", "", False)
                 End With
 
             End Using
@@ -1079,9 +1078,7 @@ Public Class frmREG501
 
         Try
 
-            Dim sortKeys() As Integer = {12}
-
-            eshList.ShortCuts.Add(Keys.Return, sortKeys)
+            eshList.ShortCuts.Add(Keys.Return, New Integer() {GrapeCity.Win.ElTabelle.Command.LastFromCell})
 
             eshList.MouseWheelAction = GrapeCity.Win.ElTabelle.MouseWheelAction.Scroll
             eshList.AllowClipboard = True
@@ -1089,8 +1086,7 @@ Public Class frmREG501
 
             '列の数
             eshSheet.MaxColumns = 11
-            ' The 11 columns must match LIST_COL_NO 0 to 10. P_fncDispMonthList also addresses
-            ' them by literal index.
+            ' The 11 columns must match LIST_COL_NO 0 to 10.
             eshSheet.MaxRows = 0
 
             '列のフォーマット
@@ -1472,11 +1468,11 @@ Public Class frmREG501
                     If intCnt >= eshSheet.MaxRows Then
                         eshSheet.MaxRows += 1
                     End If
-                    ' Column 0 holds a yyyy/MM/dd text. P_fncInsert parses it with CDate and
+                    ' WORK_DT holds a yyyy/MM/dd text. P_fncInsert parses it with CDate and
                     ' P_fncShowREG502 checks it with IsDate.
-                    eshList(0, intCnt).Text = UtilDate.ToDate(reader("HOLIDAY")).ToString("yyyy/MM/dd")
+                    eshList(LIST_COL_NO.WORK_DT, intCnt).Text = UtilDate.ToDate(reader("HOLIDAY")).ToString("yyyy/MM/dd")
                     ' "ddd" gives the abbreviated weekday name of the current culture.
-                    eshList(1, intCnt).Text = UtilDate.ToDate(reader("HOLIDAY")).ToString("dd日（ddd）")
+                    eshList(LIST_COL_NO.DAY, intCnt).Text = UtilDate.ToDate(reader("HOLIDAY")).ToString("dd日（ddd）")
 
                     '今日の日付は太字にする
                     '日
@@ -1486,24 +1482,24 @@ Public Class frmREG501
 
                     ' Only the row equal to the database's current date is drawn bold.
                     If datNow.CompareTo(datOnly.Date) = 0 Then
-                        eshList(1, intCnt).Font = New System.Drawing.Font("ＭＳ ゴシック", 9, FontStyle.Bold)
+                        eshList(LIST_COL_NO.DAY, intCnt).Font = New System.Drawing.Font("ＭＳ ゴシック", 9, FontStyle.Bold)
                     End If
 
                     ' A saved row takes precedence over the standard hours, even when its cells
                     ' are empty.
                     If IsDBNull(reader("WORK_DT")) = False Then
                         ' 初期表示時に読み込む
-                        eshList(2, intCnt).Text = reader("START_TIME").ToString
-                        eshList(3, intCnt).Text = reader("END_TIME").ToString
-                        eshList(4, intCnt).Text = reader("BREAK_TIME").ToString
-                        eshList(5, intCnt).Text = reader("WORK_TIME").ToString
-                        eshList(6, intCnt).Text = reader("RESERVE_TIME1").ToString
-                        eshList(7, intCnt).Text = reader("RESERVE_TIME2").ToString
-                        eshList(10, intCnt).Text = reader("MEMO").ToString
+                        eshList(LIST_COL_NO.START_TIME, intCnt).Text = reader("START_TIME").ToString
+                        eshList(LIST_COL_NO.END_TIME, intCnt).Text = reader("END_TIME").ToString
+                        eshList(LIST_COL_NO.BREAK_TIME, intCnt).Text = reader("BREAK_TIME").ToString
+                        eshList(LIST_COL_NO.WORK_TIME, intCnt).Text = reader("WORK_TIME").ToString
+                        eshList(LIST_COL_NO.OVERTIME, intCnt).Text = reader("RESERVE_TIME1").ToString
+                        eshList(LIST_COL_NO.MIDNIGHT, intCnt).Text = reader("RESERVE_TIME2").ToString
+                        eshList(LIST_COL_NO.MEMO, intCnt).Text = reader("MEMO").ToString
                         ' The code column must be filled before SetSupComboValue reads it on the
                         ' next line.
-                        eshList(8, intCnt).Text = reader("WORK_KIND_CD").ToString
-                        eshList.SetSupComboValue(9, intCnt, eshList(8, intCnt).Text)
+                        eshList(LIST_COL_NO.WORK_KIND_CD, intCnt).Text = reader("WORK_KIND_CD").ToString
+                        eshList.SetSupComboValue(LIST_COL_NO.WORK_KIND_NM, intCnt, eshList(LIST_COL_NO.WORK_KIND_CD, intCnt).Text)
 
                     Else
                         '平日と出勤日のとき規定時間を表示
@@ -1527,7 +1523,7 @@ Public Class frmREG501
                     eshList.Rows(intCnt).DisabledForeColor = System.Drawing.ColorTranslator.FromWin32(UtilNumber.ToInt(reader("FORE_COLOR").ToString)) '文字色
 
                     '入力形式
-                    eshList.CellRange = New GrapeCity.Win.ElTabelle.Range(2, intCnt, 3, intCnt)
+                    eshList.CellRange = New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.START_TIME, intCnt, LIST_COL_NO.END_TIME, intCnt)
                     ' The editor for the two time cells of this row is read, its literal colour
                     ' set to the row's text colour, and written back.
                     dateEdit = CType(eshList.CellEditor, GrapeCity.Win.ElTabelle.Editors.DateEditor)
@@ -1783,15 +1779,15 @@ Public Class frmREG501
     Private Function P_fncSetTimeRound(ByRef dblValue As Double, ByVal bytTimeRound As Byte) As Double
 
         ' dblValue is ByRef, so the caller's variable is overwritten with the rounded value as
-        ' well as returned. Mode 1 uses DecCeil, mode 3 uses DecFloor, and any other value uses
+        ' well as returned. CEIL uses DecCeil, FLOOR uses DecFloor, and any other value uses
         ' DecRound, each with 2 as the second argument.
         Try
             P_fncSetTimeRound = 0
 
             Select Case bytTimeRound
-                Case 1 '切り上げ
+                Case TAX_ROUND.CEIL '切り上げ
                     dblValue = UtilNumber.DecCeil(dblValue, 2)
-                Case 3 '切り捨て
+                Case TAX_ROUND.FLOOR '切り捨て
                     dblValue = UtilNumber.DecFloor(dblValue, 2)
                 Case Else
                     dblValue = UtilNumber.DecRound(dblValue, 2)
@@ -1994,7 +1990,7 @@ Public Class frmREG501
             Next
 
             'クリック行が日付でない場合
-            If IsDate(eshList(0, intRow).Text) = False Then Exit Try
+            If IsDate(eshList(LIST_COL_NO.WORK_DT, intRow).Text) = False Then Exit Try
 
             ' The detail form is opened for the selected row's date and is disposed when this
             ' block ends.
@@ -2008,7 +2004,7 @@ Public Class frmREG501
                 G_stcAtInfo.strUserCd = iedUserCd.Text
 
                 '選択行の日付を表示する
-                frmShow.F_fncShow(1, eshList(LIST_COL_NO.WORK_DT, intRow).Text)
+                frmShow.F_fncShow(frmREG502.DISP_TYPE.DAY, eshList(LIST_COL_NO.WORK_DT, intRow).Text)
 
             End Using
 

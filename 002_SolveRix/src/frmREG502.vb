@@ -7,9 +7,8 @@ Partial Public Class frmREG502
     ''' <summary>表示列挙</summary>
     Private Enum LIST_COL_NO As Integer
         ''' <summary>
-        ''' Column order matters. P_fncSetComboList writes to intCol + 1 as the name column, and the
-        ''' clipboard code treats column 0 as the date, so DAY must stay 0. MAX_ROW is given its own
-        ''' value of 50 and is not a column.
+        ''' Column order matters. P_fncSetComboList writes to intCol + 1 as the name column. MAX_ROW
+        ''' is given its own value of 50 and is not a column.
         ''' </summary>
         DAY = 0             '日付
         TRANSPORT           '交通機関
@@ -29,10 +28,6 @@ Partial Public Class frmREG502
         MAX_ROW = 50    '行数
     End Enum
 
-    ''' <summary>
-    ''' Other code compares against the literal values 0 and 1, so MONTH must stay 0 and DAY must
-    ''' stay 1.
-    ''' </summary>
     Public Enum DISP_TYPE As Integer
         MONTH       '１ヶ月
         DAY         '一日
@@ -558,13 +553,13 @@ Partial Public Class frmREG502
                     '列
                     For col = blocks(0).LeftColumn To blocks(0).RightColumn
                         '日単位の場合、日付はコピーしない
-                        If P_bytDispType = 1 AndAlso col = 0 Then
+                        If P_bytDispType = DISP_TYPE.DAY AndAlso col = LIST_COL_NO.DAY Then
                             Continue For
                         End If
                         ' The date column is copied by Value. All other columns are copied by
                         ' Text.
-                        If col = 0 Then
-                            eshClip(indexCol, indexRow).Value = eshList(0, row).Value
+                        If col = LIST_COL_NO.DAY Then
+                            eshClip(indexCol, indexRow).Value = eshList(LIST_COL_NO.DAY, row).Value
                         Else
                             eshClip(indexCol, indexRow).Text = eshList(col, row).Text
                         End If
@@ -849,8 +844,7 @@ Partial Public Class frmREG502
     Private Function P_fncSheetFormat(ByRef eshSheet As TORVAVIK.Win.Controls.SheetEx) As Boolean
         Try
 
-            Dim ShortKey() As Integer = {12}
-            eshSheet.ShortCuts.Add(Keys.Enter, ShortKey)
+            eshSheet.ShortCuts.Add(Keys.Enter, New Integer() {GrapeCity.Win.ElTabelle.Command.LastFromCell})
             eshSheet.AllowClipboard = True
             ' Ten columns, from DAY through MEMO_NM.
             eshSheet.MaxColumns = CInt(LIST_COL_NO.LAST_COL + 1)
@@ -873,7 +867,7 @@ Partial Public Class frmREG502
             '行ヘッダーフォント(幅)
             eshSheet.RowHeaders.Font = New System.Drawing.Font("ＭＳ ゴシック", 9)
             eshSheet.ColumnHeaders.Font = New System.Drawing.Font("ＭＳ ゴシック", 9)
-            eshSheet.SetColumn(LIST_COL_NO.DAY, "日付", 100, G_stcUserInfo.objSheetNeedColor, P_bytDispType = 1)                       '編集日付
+            eshSheet.SetColumn(LIST_COL_NO.DAY, "日付", 100, G_stcUserInfo.objSheetNeedColor, P_bytDispType = DISP_TYPE.DAY)                       '編集日付
             eshSheet.SetColumn(LIST_COL_NO.TRANSPORT, "交通機関", 100)                     '交通機関
             eshSheet.SetColumn(LIST_COL_NO.TRANSPORT_NM, "交通機関名", 100, objDefBackColor, True)                      '交通機関名
             eshSheet.SetColumn(LIST_COL_NO.DEPARTURE, "発地", 100, objDefBackColor, False)                         '発地
@@ -965,7 +959,7 @@ Partial Public Class frmREG502
             Dim datEnd As Date
 
             '月単位
-            If P_bytDispType = 0 Then
+            If P_bytDispType = DISP_TYPE.MONTH Then
                 datStart = G_fncGetSettleDt(datTarget, 3)
                 ' The period runs from the start date up to the day before the same date one month
                 ' later. For example, a start on the 21st gives an end on the 20th of the next
@@ -1048,7 +1042,7 @@ Partial Public Class frmREG502
             'バインド用値取得
             P_strNoTmp = eshList.ActiveCell.Text
 
-            If P_bytDispType = 0 Then
+            If P_bytDispType = DISP_TYPE.MONTH Then
                 ' This must be built the same way as in idaDispDay_Validating. That handler
                 ' compares the two strings to decide whether the date really changed.
                 P_datTmpDate = CType(New Date(idaDispDay.Value.Year, idaDispDay.Value.Month, 1), String)
@@ -1086,7 +1080,7 @@ Partial Public Class frmREG502
             Dim strUserCd As String = ""
             ' In month mode the typed user code is saved. In day mode the user code is taken from
             ' G_stcAtInfo, which P_fncDisp sets to the code that was last displayed.
-            If P_bytDispType = 0 Then
+            If P_bytDispType = DISP_TYPE.MONTH Then
                 strUserCd = iedUserCd.Text
             Else
                 strUserCd = G_stcAtInfo.strUserCd
@@ -1146,7 +1140,7 @@ Partial Public Class frmREG502
 
                     ' In day mode every row is stored under the date shown in idaDispDay, whatever
                     ' the row's own date cell holds.
-                    If P_bytDispType = 0 Then
+                    If P_bytDispType = DISP_TYPE.MONTH Then
                         strSql.Append(ControlChars.Tab & ControlChars.Tab).Append(UtilDate.ToSql(eshList(LIST_COL_NO.DAY, intRow).Value, SqlDateMember.None))
                     Else
                         strSql.Append(ControlChars.Tab & ControlChars.Tab).Append(UtilDate.ToSql(CType(idaDispDay.Value, Date), SqlDateMember.None))

@@ -105,7 +105,7 @@ Public Class frmRPT501
             'ユーザーマスターの検索
             Using Formclass As New frmLST000
                 Dim Ret As frmLST000.Lst000_Return
-                Ret = Formclass.F_fncShow(1, "", "", "", False)
+                Ret = Formclass.F_fncShow(MASTER_NO.USER, "", "", "", False)
                 ' When the lookup is cancelled, both the code and the name stay as they were.
                 If Ret.blnReturn = True Then
                     Me.iedUserCd.Text = Ret.strCode
@@ -291,7 +291,7 @@ Public Class frmRPT501
                             objEXCEL.FilePath = strPath
                             objEXCEL.FileName = strTemp
                             'テンプレート取り込み
-                            objEXCEL.Open(Application.StartupPath & "\TemplateFile\AttendanceSheet.xls")
+                            objEXCEL.Open(Application.StartupPath & G_ATTENDANCE_SHEET)
                             'システム日付設定
                             objEXCEL.CellsValue(Conf.intSysdateRow, Conf.intSysdateCol, G_objDbClient.Sysdate())
                             '会社名設定
@@ -528,7 +528,7 @@ Public Class frmRPT501
                             objEXCEL.FilePath = strPath
                             objEXCEL.FileName = strTemp
                             'テンプレート取り込み
-                            objEXCEL.Open(Application.StartupPath & "\TemplateFile\WorkSheet.xls")
+                            objEXCEL.Open(Application.StartupPath & G_WORK_SHEET)
                             'システム日付設定
                             objEXCEL.CellsValue(Conf.intSysdateRow, Conf.intSysdateCol, G_objDbClient.Sysdate())
                             '会社名設定

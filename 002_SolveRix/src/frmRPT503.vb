@@ -44,7 +44,7 @@ Public Class frmRPT503
             idaWorkDtFrom.SetValue(G_stcAtInfo.datDate)
             idaWorkDtTo.SetValue(G_stcAtInfo.datDate)
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 
@@ -58,7 +58,7 @@ Public Class frmRPT503
         Try
             Me.Dispose()
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 
@@ -78,14 +78,14 @@ Public Class frmRPT503
         Try
             Using objForm As New frmLST000
                 Dim stcReturn As frmLST000.Lst000_Return
-                stcReturn = objForm.F_fncShow(1, "", "", "", False)
+                stcReturn = objForm.F_fncShow(MASTER_NO.USER, "", "", "", False)
                 If stcReturn.blnReturn = True Then
                     iedUserCd.Text = stcReturn.strCode
                     lblUserNm.Text = stcReturn.strName
                 End If
             End Using
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 
@@ -96,7 +96,7 @@ Public Class frmRPT503
             ' Refreshes the shown user name whenever the code field is left.
             lblUserNm.Text = G_fncCodeToName(MASTER_NO.USER, iedUserCd, btnUserCd.Text, "")
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 
@@ -179,13 +179,13 @@ Public Class frmRPT503
 
                     End If
                 Else
-                    Call G_fncMsgBox("該当データが存在しません。", 64, My.Application.Info.Title)
+                    Call G_fncMsgBox("該当データが存在しません。", MsgBoxStyle.Information, My.Application.Info.Title)
                 End If
 
             End Using
 
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         Finally
             ' Resets the cursor even when a check exits early or an error occurs.
             Me.Cursor = Cursors.Default
@@ -208,7 +208,7 @@ Public Class frmRPT503
         Try
             Me.Close()
         Catch ex As Exception
-            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, 16, My.Application.Info.Title)
+            Call G_fncMsgBox(Me.Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 

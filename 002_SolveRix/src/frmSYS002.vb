@@ -180,7 +180,7 @@ Public Class frmSYS002
                 sql.Append(" SELECT BMT001.USER_CD ")
                 sql.Append("       ,BMT001.PSWD ")
                 sql.Append("   FROM BMT001 ")
-                sql.Append("  WHERE BMT001.USER_CD = ").Append(UtilString.ToSql("999"))
+                sql.Append("  WHERE BMT001.USER_CD = ").Append(UtilString.ToSql(G_ADMIN_USER_CD))
                 sql.Append("    AND BMT001.DEL_FLG = 0 ")
                 Using dr As System.Data.Common.DbDataReader = G_objDbClient.ExecuteReader(sql.ToString())
                     If dr.Read() Then

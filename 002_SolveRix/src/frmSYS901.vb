@@ -244,7 +244,7 @@ Public Class frmSYS901
                     strNote = ""
 
                     '色情報登録
-                    G_fncSetSystemConfig("SYSTEM_COLOR", Me.Text, "*", strFuncBgColor, strFuncFgColor, _
+                    G_fncSetSystemConfig(G_SYSTEM_COLOR, Me.Text, "*", strFuncBgColor, strFuncFgColor, _
                                          strGroupBgColor, strGroupFgColor, strReverseBgColor, strNeedBgColor, _
                                          strItem04, strItem05, strItem06, strItem07, intSort, strNote)
                     ' Commit comes before the success message and the reload below, so the row is
@@ -429,7 +429,7 @@ Public Class frmSYS901
             strSql.Append(" FROM   SAT001 ")
             ' The colours are one row keyed by KIND_CD "SYSTEM_COLOR" and CODE "*". btnReg_Click
             ' writes to the same key.
-            strSql.Append(" WHERE  KIND_CD = ").Append(UtilString.ToSql("SYSTEM_COLOR"))
+            strSql.Append(" WHERE  KIND_CD = ").Append(UtilString.ToSql(G_SYSTEM_COLOR))
             strSql.Append(" AND    CODE    = ").Append(UtilString.ToSql("*"))
 
             objReader = G_objDbClient.ExecuteReader(strSql.ToString)

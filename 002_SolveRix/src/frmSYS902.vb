@@ -27,7 +27,7 @@ Public Class frmSYS902
         Catch ex As Exception
             'キャッチした例外の処理
             G_fncMsgBox(Me.Text & "でエラーが発生しました。" & ControlChars.CrLf & "内容：" & ex.Message, _
-                        16, My.Application.Info.Title)
+                        MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
 
     End Sub
@@ -38,7 +38,7 @@ Public Class frmSYS902
         Catch ex As Exception
             'キャッチした例外の処理
             G_fncMsgBox(Me.Text & "でエラーが発生しました。" & ControlChars.CrLf & "内容：" & ex.Message, _
-                        16, My.Application.Info.Title)
+                        MsgBoxStyle.Critical, My.Application.Info.Title)
         End Try
     End Sub
 End Class

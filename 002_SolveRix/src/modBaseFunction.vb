@@ -1398,7 +1398,7 @@ Public Module modBaseFunction
             G_fncElTabelleSaveXlsFile = False
 
             ' システムコンフィグから出力パス取得
-            strDefaultFilePath = G_fncGetSystemConfig("SYSTEM_FILE_OUT_PATH")
+            strDefaultFilePath = G_fncGetSystemConfig(G_SYSTEM_FILE_OUT_PATH)
             ' SAVEダイアログへのパス設定
             Using dialogSaveFileDlg As New SaveFileDialog
                 ' The default file name is strFileName, "_", the database server time as
@@ -1493,7 +1493,7 @@ Public Module modBaseFunction
             G_objDbClient.BeginTransaction()
             Try
 
-                Call G_fncSetSystemConfig("SYSTEM_FILE_OUT_PATH", "ファイル出力パス", "*", UtilString.LeftB(Path.GetDirectoryName(strFilePath), 100))
+                Call G_fncSetSystemConfig(G_SYSTEM_FILE_OUT_PATH, "ファイル出力パス", "*", UtilString.LeftB(Path.GetDirectoryName(strFilePath), 100))
 
                 G_objDbClient.Commit()
 
@@ -1532,7 +1532,7 @@ Public Module modBaseFunction
             G_fncGetFilePath = False
 
             ' システムコンフィグから出力パス取得
-            strDefaultFilePath = G_fncGetSystemConfig("SYSTEM_FILE_OUT_PATH")
+            strDefaultFilePath = G_fncGetSystemConfig(G_SYSTEM_FILE_OUT_PATH)
 
             ' SAVEダイアログへのパス設定
             Using dialogSaveFileDlg As New SaveFileDialog
@@ -1556,7 +1556,7 @@ Public Module modBaseFunction
             G_objDbClient.BeginTransaction()
             Try
 
-                Call G_fncSetSystemConfig("SYSTEM_FILE_OUT_PATH", "ファイル出力パス", "*", _
+                Call G_fncSetSystemConfig(G_SYSTEM_FILE_OUT_PATH, "ファイル出力パス", "*", _
                                           UtilString.LeftB(Path.GetDirectoryName(strFilePath), 100))
 
                 G_objDbClient.Commit()

@@ -223,7 +223,7 @@ Public Module modBaseStructure
 
                 strSQL.Append(" SELECT * ")
                 strSQL.Append(" FROM   SAT001 ")
-                strSQL.Append(" WHERE  KIND_CD = ").Append(UtilString.ToSql("SYSTEM_COLOR"))
+                strSQL.Append(" WHERE  KIND_CD = ").Append(UtilString.ToSql(G_SYSTEM_COLOR))
                 strSQL.Append(" AND    CODE    = ").Append(UtilString.ToSql("*"))
 
                 objReader = G_objDbClient.ExecuteReader(strSQL.ToString())

@@ -20,7 +20,7 @@ Partial Class MyApplication
             G_objDbClient.Dispose()
 
             '使用後、データベース最適化処理を行う。
-            Utility.CompactDatabase("SolveRix.dat", "<DB_PASSWORD>")
+            Utility.CompactDatabase(F_DB_DATASOURCE, "<DB_PASSWORD>")
 
         Catch objException As Exception
 
@@ -41,7 +41,7 @@ Partial Class MyApplication
         Try
 
             'データベース接続処理を行う。
-            G_objDbClient = New OleDbClient("SolveRix.dat", "<DB_PASSWORD>")
+            G_objDbClient = New OleDbClient(F_DB_DATASOURCE, "<DB_PASSWORD>")
 
             'ユーザー情報の初期化
             G_stcUserInfo.Clear()

@@ -7,9 +7,9 @@ namespace TORVAVIK.Common.Utility
 	{
 		/// <summary>'値'（空文字は ''）</summary>
 		Normal = 0,
-		/// <summary>前方一致 '値%'。frmLST000 は 1 をそのまま渡す。</summary>
+		/// <summary>前方一致 '値%'</summary>
 		Match = 1,
-		/// <summary>部分一致 '%値%'。frmLST000 は 3 をそのまま渡す。</summary>
+		/// <summary>部分一致 '%値%'</summary>
 		Contain = 3,
 		/// <summary>'値'（空文字は NULL）</summary>
 		None = 4,
