@@ -121,7 +121,7 @@ Partial Public Class frmMST002
     ''' <param name="e"></param>
     ''' <remarks>
     ''' </remarks>
-    Private Sub frmMST001_Resize(ByVal Sender As Object, ByVal e As System.EventArgs) _
+    Private Sub frmMST002_Resize(ByVal Sender As Object, ByVal e As System.EventArgs) _
         Handles MyBase.Resize
         Try
             eshList.Redraw = False
@@ -489,7 +489,7 @@ Partial Public Class frmMST002
             ' row with only 部門名略 or 備考 filled counts as blank here and in P_fncInsert, so it is
             ' not saved.
             Dim intRow As Integer
-            Dim intDat As Integer
+            Dim intRow2 As Integer
 
             ' ステータスバーをクリア
             G_fncSetStatusLabel("")
@@ -540,30 +540,30 @@ Partial Public Class frmMST002
                 End If
 
                 ' 確認
-                For intDat = intRow + 1 To eshList.MaxRows - 1
+                For intRow2 = intRow + 1 To eshList.MaxRows - 1
                     ' 入力が空白のものは対象外
-                    If eshList(LIST_COL_NO.SECTION_CD, intDat).Text.CompareTo(String.Empty) = 0 AndAlso _
-                      eshList(LIST_COL_NO.SECTION_NM, intDat).Text.CompareTo(String.Empty) = 0 Then
+                    If eshList(LIST_COL_NO.SECTION_CD, intRow2).Text.CompareTo(String.Empty) = 0 AndAlso _
+                      eshList(LIST_COL_NO.SECTION_NM, intRow2).Text.CompareTo(String.Empty) = 0 Then
                         Continue For
                     End If
 
                     ' 重複していないか確認
                     If eshList(LIST_COL_NO.SECTION_CD, intRow).Text.CompareTo _
-                                (eshList(LIST_COL_NO.SECTION_CD, intDat).Text) = 0 Then
+                                (eshList(LIST_COL_NO.SECTION_CD, intRow2).Text) = 0 Then
                         ' Row numbers are shown 1-based, so indexes 0 and 4 read as rows 1 and 5.
                         ' Focus goes to the later of the two rows.
                         G_fncMsgBox(eshList.ColumnHeaders(LIST_COL_NO.SECTION_CD, 0).Value & "が重複している為、" & "登録できません。" & vbCrLf & _
-                                                    "（" & (intRow + 1) & "行目と" & (intDat + 1) & "行目）", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                                    "（" & (intRow + 1) & "行目と" & (intRow2 + 1) & "行目）", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                         ' フォーカスセット
-                        eshList.ActivePosition = New Position(LIST_COL_NO.SECTION_CD, intDat)
+                        eshList.ActivePosition = New Position(LIST_COL_NO.SECTION_CD, intRow2)
 
                         ' フォーカスセット
                         eshList.Focus()
                         Exit Sub
 
                     End If
-                Next intDat
+                Next intRow2
             Next intRow
 
             ' 登録確認
@@ -864,41 +864,41 @@ Partial Public Class frmMST002
 
             ' データ部展開-----------------------------------------------------------
 
-            Dim sbppSelect As New System.Text.StringBuilder
+            Dim sbSql As New System.Text.StringBuilder
 
-            sbppSelect.Append(vbCrLf).Append("SELECT")
-            sbppSelect.Append(vbCrLf).Append("        BMT002.SECTION_CD")           ' 部門コード
-            sbppSelect.Append(vbCrLf).Append("       ,BMT002.SECTION_NM")           ' 部門名
-            sbppSelect.Append(vbCrLf).Append("       ,BMT002.SECTION_NM_S")         ' 部門名略
-            sbppSelect.Append(vbCrLf).Append("       ,BMT002.MEMO")                 ' 備考
-            sbppSelect.Append(vbCrLf).Append("FROM   BMT002 ")
+            sbSql.Append(vbCrLf).Append("SELECT")
+            sbSql.Append(vbCrLf).Append("        BMT002.SECTION_CD")           ' 部門コード
+            sbSql.Append(vbCrLf).Append("       ,BMT002.SECTION_NM")           ' 部門名
+            sbSql.Append(vbCrLf).Append("       ,BMT002.SECTION_NM_S")         ' 部門名略
+            sbSql.Append(vbCrLf).Append("       ,BMT002.MEMO")                 ' 備考
+            sbSql.Append(vbCrLf).Append("FROM   BMT002 ")
             ' Search filters are added only in reference mode. In insert mode the grid must load
             ' every row with DEL_FLG = 0, because registering replaces the whole table with the
             ' grid contents.
-            sbppSelect.Append(vbCrLf).Append("WHERE  BMT002.DEL_FLG = 0")
+            sbSql.Append(vbCrLf).Append("WHERE  BMT002.DEL_FLG = 0")
 
             ' 閲覧モードの場合は、検索条件をつける
             If Me.P_bytMode = MASTER_MODE.REFERENCE Then
                 ' 部門コード
                 If iedSectionCd.Text.CompareTo(String.Empty) <> 0 Then
-                    sbppSelect.Append(" AND BMT002.SECTION_CD LIKE ").Append( _
+                    sbSql.Append(" AND BMT002.SECTION_CD LIKE ").Append( _
                                                     TORVAVIK.Common.Utility.UtilString.ToSql(iedSectionCd.Text, TORVAVIK.Common.Utility.SqlStringMember.Match))
                 End If
 
                 ' 部門名
                 If iedSectionNm.Text.CompareTo(String.Empty) <> 0 Then
-                    sbppSelect.Append(" AND BMT002.SECTION_NM LIKE ").Append( _
+                    sbSql.Append(" AND BMT002.SECTION_NM LIKE ").Append( _
                                         TORVAVIK.Common.Utility.UtilString.ToSql(iedSectionNm.Text, TORVAVIK.Common.Utility.SqlStringMember.Contain))
                 End If
             End If
 
-            sbppSelect.Append(vbCrLf).Append("ORDER BY BMT002.SECTION_CD, BMT002.SECTION_NM")
+            sbSql.Append(vbCrLf).Append("ORDER BY BMT002.SECTION_CD, BMT002.SECTION_NM")
 
             ' シートにバインドしているデータソースを解除
             eshSheet.DataSource = Nothing
 
             ' SQLをシートに反映
-            Call G_fncSqlToSheet(sbppSelect.ToString, eshSheet, False, -1, -1)
+            Call G_fncSqlToSheet(sbSql.ToString, eshSheet, False, -1, -1)
 
             ' 追加モードで行数が最大行数未満の場合は最大行数まで増やす
             If Me.P_bytMode = MASTER_MODE.INSERT AndAlso eshSheet.MaxRows < LIST_COL_NO.MAX_ROW Then
@@ -1022,7 +1022,7 @@ Partial Public Class frmMST002
             ' 一度削除
             P_fncDelete()
 
-            Dim sbql As New System.Text.StringBuilder
+            Dim sbSql As New System.Text.StringBuilder
 
             Dim intRow As Integer
 
@@ -1036,59 +1036,59 @@ Partial Public Class frmMST002
                 End If
 
                 ' テキストのクリア
-                sbql.Remove(0, sbql.Length)
+                sbSql.Remove(0, sbSql.Length)
 
                 ' Each saved row gets DEL_FLG 0 and DEL_DT NULL. Both the insert and update stamps
                 ' are set to NOW() and the current user.
-                sbql.Append(vbCrLf).Append("INSERT INTO BMT002")
-                sbql.Append(vbCrLf).Append("( ")
-                sbql.Append(vbCrLf).Append("     [SECTION_CD]")                                ' 部門コード
-                sbql.Append(vbCrLf).Append("    ,[DEL_FLG]")                                   ' 削除フラグ
-                sbql.Append(vbCrLf).Append("    ,[DEL_DT]")                                    ' 削除日時
-                sbql.Append(vbCrLf).Append("    ,[UPDT_DT]")                                   ' 更新日時
-                sbql.Append(vbCrLf).Append("    ,[UPDT_USER]")                                 ' 更新者
-                sbql.Append(vbCrLf).Append("    ,[ISRT_DT]")                                   ' 登録日時
-                sbql.Append(vbCrLf).Append("    ,[ISRT_USER]")                                 ' 登録者
-                sbql.Append(vbCrLf).Append("    ,[SECTION_NM]")                                ' 部門名
-                sbql.Append(vbCrLf).Append("    ,[SECTION_NM_S]")                              ' 部門名略
-                sbql.Append(vbCrLf).Append("    ,[SECTION_NM_O]")                              ' 部門英名
-                sbql.Append(vbCrLf).Append("    ,[FUNC_ID]")                                   ' 機能ID
-                sbql.Append(vbCrLf).Append("    ,[COST_M]")                                    ' コスト資料額(月)
-                sbql.Append(vbCrLf).Append("    ,[COST_H]")                                    ' コスト資料額(時)
-                sbql.Append(vbCrLf).Append("    ,[PR_SECTION_CD]")                             ' 上位部門コード
-                sbql.Append(vbCrLf).Append("    ,[OUT_ORDER]")                                 ' 出力順
-                sbql.Append(vbCrLf).Append("    ,[MEMO]")                                      ' 備考
-                sbql.Append(vbCrLf).Append(")")
-                sbql.Append(vbCrLf).Append("VALUES")
-                sbql.Append(vbCrLf).Append("( ")
-                sbql.Append(vbCrLf).Append("     ").Append( _
+                sbSql.Append(vbCrLf).Append("INSERT INTO BMT002")
+                sbSql.Append(vbCrLf).Append("( ")
+                sbSql.Append(vbCrLf).Append("     [SECTION_CD]")                                ' 部門コード
+                sbSql.Append(vbCrLf).Append("    ,[DEL_FLG]")                                   ' 削除フラグ
+                sbSql.Append(vbCrLf).Append("    ,[DEL_DT]")                                    ' 削除日時
+                sbSql.Append(vbCrLf).Append("    ,[UPDT_DT]")                                   ' 更新日時
+                sbSql.Append(vbCrLf).Append("    ,[UPDT_USER]")                                 ' 更新者
+                sbSql.Append(vbCrLf).Append("    ,[ISRT_DT]")                                   ' 登録日時
+                sbSql.Append(vbCrLf).Append("    ,[ISRT_USER]")                                 ' 登録者
+                sbSql.Append(vbCrLf).Append("    ,[SECTION_NM]")                                ' 部門名
+                sbSql.Append(vbCrLf).Append("    ,[SECTION_NM_S]")                              ' 部門名略
+                sbSql.Append(vbCrLf).Append("    ,[SECTION_NM_O]")                              ' 部門英名
+                sbSql.Append(vbCrLf).Append("    ,[FUNC_ID]")                                   ' 機能ID
+                sbSql.Append(vbCrLf).Append("    ,[COST_M]")                                    ' コスト資料額(月)
+                sbSql.Append(vbCrLf).Append("    ,[COST_H]")                                    ' コスト資料額(時)
+                sbSql.Append(vbCrLf).Append("    ,[PR_SECTION_CD]")                             ' 上位部門コード
+                sbSql.Append(vbCrLf).Append("    ,[OUT_ORDER]")                                 ' 出力順
+                sbSql.Append(vbCrLf).Append("    ,[MEMO]")                                      ' 備考
+                sbSql.Append(vbCrLf).Append(")")
+                sbSql.Append(vbCrLf).Append("VALUES")
+                sbSql.Append(vbCrLf).Append("( ")
+                sbSql.Append(vbCrLf).Append("     ").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(eshList(LIST_COL_NO.SECTION_CD, intRow).Text, TORVAVIK.Common.Utility.SqlStringMember.Val))              ' 部門コード
-                sbql.Append(vbCrLf).Append("    ,0")                                           ' 削除フラグ
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' 削除日時
-                sbql.Append(vbCrLf).Append("    ,NOW()")                                       ' 更新日時
-                sbql.Append(vbCrLf).Append("    ,").Append( _
+                sbSql.Append(vbCrLf).Append("    ,0")                                           ' 削除フラグ
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' 削除日時
+                sbSql.Append(vbCrLf).Append("    ,NOW()")                                       ' 更新日時
+                sbSql.Append(vbCrLf).Append("    ,").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(G_stcUserInfo.strUserCd))       ' 更新者
-                sbql.Append(vbCrLf).Append("    ,NOW()")                                       ' 登録日時
-                sbql.Append(vbCrLf).Append("    ,").Append( _
+                sbSql.Append(vbCrLf).Append("    ,NOW()")                                       ' 登録日時
+                sbSql.Append(vbCrLf).Append("    ,").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(modBaseVariable.G_stcUserInfo.strUserCd))  ' 登録者
-                sbql.Append(vbCrLf).Append("    ,").Append( _
+                sbSql.Append(vbCrLf).Append("    ,").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(eshList(LIST_COL_NO.SECTION_NM, intRow).Text, TORVAVIK.Common.Utility.SqlStringMember.Val))              ' 部門名
-                sbql.Append(vbCrLf).Append("    ,").Append( _
+                sbSql.Append(vbCrLf).Append("    ,").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(eshList(LIST_COL_NO.SECTION_NM_S, intRow).Text, TORVAVIK.Common.Utility.SqlStringMember.Val))              ' 部門名略
                 ' Columns the grid does not hold are written as NULL, or 0 for OUT_ORDER, for
                 ' every row. Since the row was deleted first, no earlier value in them is kept.
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' 部門英名
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' 機能ID
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' コスト資料額(月)
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' コスト資料額(時)
-                sbql.Append(vbCrLf).Append("    ,NULL")                                        ' 上位部門コード
-                sbql.Append(vbCrLf).Append("    ,0")                                           ' 出力順
-                sbql.Append(vbCrLf).Append("    ,").Append( _
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' 部門英名
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' 機能ID
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' コスト資料額(月)
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' コスト資料額(時)
+                sbSql.Append(vbCrLf).Append("    ,NULL")                                        ' 上位部門コード
+                sbSql.Append(vbCrLf).Append("    ,0")                                           ' 出力順
+                sbSql.Append(vbCrLf).Append("    ,").Append( _
                             TORVAVIK.Common.Utility.UtilString.ToSql(eshList(LIST_COL_NO.MEMO, intRow).Text, TORVAVIK.Common.Utility.SqlStringMember.Val))              ' 備考
-                sbql.Append(vbCrLf).Append(")")
+                sbSql.Append(vbCrLf).Append(")")
 
                 ' 登録
-                G_objDbClient.ExecuteNonQuery(sbql.ToString)
+                G_objDbClient.ExecuteNonQuery(sbSql.ToString)
 
             Next intRow
 
@@ -1114,13 +1114,13 @@ Partial Public Class frmMST002
         ' that re-inserts the grid rows.
         Try
 
-            Dim sbql As New System.Text.StringBuilder
+            Dim sbSql As New System.Text.StringBuilder
 
             ' 削除SQL
-            sbql.Append(vbCrLf).Append("DELETE FROM BMT002")
+            sbSql.Append(vbCrLf).Append("DELETE FROM BMT002")
 
             ' 削除
-            G_objDbClient.ExecuteNonQuery(sbql.ToString)
+            G_objDbClient.ExecuteNonQuery(sbSql.ToString)
 
             Return True
 

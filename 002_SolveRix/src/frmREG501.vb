@@ -77,13 +77,13 @@ Public Class frmREG501
         Dim strStartTime As String
         Dim strEndTime As String
         Dim dblBreakTime As Double
-        Dim dblWortTime As Double
+        Dim dblWorkTime As Double
 
         Friend Sub clear()
             Me.strStartTime = ""
             Me.strEndTime = ""
             Me.dblBreakTime = 0
-            Me.dblWortTime = 0
+            Me.dblWorkTime = 0
 
         End Sub
     End Structure
@@ -283,11 +283,11 @@ Public Class frmREG501
                     Using frmObj As New frmMST015_01
 
                         With frmObj
-                            Dim strRemark As String = eshList.Columns(intCol).Tag
+                            Dim strKindCd As String = eshList.Columns(intCol).Tag
                             Dim strCaption As String = eshList.ColumnHeaders(intCol, 0).Value
-                            .F_fncShow(strRemark, strCaption, 2, 20)
+                            .F_fncShow(strKindCd, strCaption, 2, 20)
                             eshList.ColumnHeaders(intCol, 0).Value = strCaption
-                            eshList.Columns(intCol).Tag = strRemark
+                            eshList.Columns(intCol).Tag = strKindCd
                         End With
 
                     End Using
@@ -1509,7 +1509,7 @@ Public Class frmREG501
                             eshList(LIST_COL_NO.START_TIME, intCnt).Text = stcWorkHour.strStartTime
                             eshList(LIST_COL_NO.END_TIME, intCnt).Text = stcWorkHour.strEndTime
                             eshList(LIST_COL_NO.BREAK_TIME, intCnt).Text = UtilString.ZeroToNullString(stcWorkHour.dblBreakTime)
-                            eshList(LIST_COL_NO.WORK_TIME, intCnt).Text = UtilString.ZeroToNullString(stcWorkHour.dblWortTime)
+                            eshList(LIST_COL_NO.WORK_TIME, intCnt).Text = UtilString.ZeroToNullString(stcWorkHour.dblWorkTime)
 
                         End If
 
@@ -1707,7 +1707,7 @@ Public Class frmREG501
                     End If
 
                     '実勤時間を計算
-                    stcWorkHour.dblWortTime = Me.P_fncGetWorkTime(dbReader("AM_FROM").ToString, dbReader("PM_TO").ToString, dblBreakTime)
+                    stcWorkHour.dblWorkTime = Me.P_fncGetWorkTime(dbReader("AM_FROM").ToString, dbReader("PM_TO").ToString, dblBreakTime)
 
                 End If
             End Using

@@ -910,7 +910,6 @@ Partial Public Class frmREG502
     ''' <remarks>指定された列にコンボ（隣列に名称を表示）をセットする</remarks>
     Private Function P_fncSetComboList(ByVal intCol As Integer) As Boolean
         Dim intRowIdx As Integer
-        Dim intColIdx As Integer
 
         Try
             '行名称をセット
@@ -924,9 +923,9 @@ Partial Public Class frmREG502
             eshList.SetSuperiorComboEditor(intCol, G_fncGetComboItem(15, eshList.Columns(intCol).Tag, 1, True), CType((eshList.Columns(intCol).Tag), String), True, Windows.Forms.ImeMode.Hiragana)
 
             'コード用にセル値を詰める
-            For intColIdx = 0 To eshList.MaxRows - 1
-                eshList(intCol, intColIdx).Text = eshList(intCol + 1, intColIdx).Text
-            Next intColIdx
+            For intRowIdx = 0 To eshList.MaxRows - 1
+                eshList(intCol, intRowIdx).Text = eshList(intCol + 1, intRowIdx).Text
+            Next intRowIdx
 
         Catch ex As Exception
             Throw

@@ -27,7 +27,7 @@ Partial Class frmRPT000
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.chkProperty = New TORVAVIK.Win.Controls.CheckBoxEx
         Me.iliPrinter = New TORVAVIK.Win.Controls.ListEx
-        Me.lblPriceRankCd = New TORVAVIK.Win.Controls.LabelEx
+        Me.lblPrinter = New TORVAVIK.Win.Controls.LabelEx
         Me.pnlRunButton.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         CType(Me.iliPrinter, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -104,7 +104,7 @@ Partial Class frmRPT000
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GroupBox1.Controls.Add(Me.chkProperty)
         Me.GroupBox1.Controls.Add(Me.iliPrinter)
-        Me.GroupBox1.Controls.Add(Me.lblPriceRankCd)
+        Me.GroupBox1.Controls.Add(Me.lblPrinter)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 0)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(344, 168)
@@ -130,15 +130,15 @@ Partial Class frmRPT000
         Me.iliPrinter.Size = New System.Drawing.Size(328, 104)
         Me.iliPrinter.TabIndex = 1
         '
-        'lblPriceRankCd
+        'lblPrinter
         '
-        Me.lblPriceRankCd.AutoSize = True
-        Me.lblPriceRankCd.Location = New System.Drawing.Point(8, 16)
-        Me.lblPriceRankCd.Name = "lblPriceRankCd"
-        Me.lblPriceRankCd.Size = New System.Drawing.Size(65, 12)
-        Me.lblPriceRankCd.TabIndex = 0
-        Me.lblPriceRankCd.Text = "プリンタ名"
-        Me.lblPriceRankCd.UseMnemonic = False
+        Me.lblPrinter.AutoSize = True
+        Me.lblPrinter.Location = New System.Drawing.Point(8, 16)
+        Me.lblPrinter.Name = "lblPrinter"
+        Me.lblPrinter.Size = New System.Drawing.Size(65, 12)
+        Me.lblPrinter.TabIndex = 0
+        Me.lblPrinter.Text = "プリンタ名"
+        Me.lblPrinter.UseMnemonic = False
         '
         'frmRPT000
         '
@@ -169,7 +169,7 @@ Partial Class frmRPT000
     Friend WithEvents btnView As System.Windows.Forms.Button
     Friend WithEvents pnlRunButton As System.Windows.Forms.Panel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents lblPriceRankCd As TORVAVIK.Win.Controls.LabelEx
+    Friend WithEvents lblPrinter As TORVAVIK.Win.Controls.LabelEx
     Friend WithEvents iliPrinter As TORVAVIK.Win.Controls.ListEx
     Friend WithEvents chkProperty As TORVAVIK.Win.Controls.CheckBoxEx
 End Class

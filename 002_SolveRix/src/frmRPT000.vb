@@ -30,7 +30,7 @@ Public Class frmRPT000
             '-----------------------------------------------------------------------------------------------
             Cursor = Cursors.WaitCursor
 
-            Dim iliIndex As Integer                         'コンボのアイテムのインデックス
+            Dim intIndex As Integer                         'コンボのアイテムのインデックス
             Dim strBuffer As String
 
             iliPrinter.Items.Clear()
@@ -38,13 +38,13 @@ Public Class frmRPT000
             'インストールされているプリンターを取得する
             For Each strBuffer In Printing.PrinterSettings.InstalledPrinters
                 ' Add returns the new item's position, which is the value SelectedIndex needs.
-                iliIndex = iliPrinter.Items.Add(strBuffer)
+                intIndex = iliPrinter.Items.Add(strBuffer)
 
                 'デフォルトのプリンタをコンボボックスのインデックス番号にて表示
                 If strBuffer.ToString = rptWork.Document.Printer.PrinterName Then
                     ' If no installed printer matches this name, nothing is selected, and preview,
                     ' print and double-click all do nothing until the user picks a printer.
-                    iliPrinter.SelectedIndex = iliIndex
+                    iliPrinter.SelectedIndex = intIndex
                 End If
             Next
 
@@ -87,11 +87,11 @@ Public Class frmRPT000
         Dim blnReturnDlg As Boolean                     '戻り値用
 
         Try
-            Dim frmChild As Object
+            Dim frmOwner As Object
             ' Owner is the form passed to ShowDialog in F_fncShow. It is called late-bound, so it
             ' must expose G_fncGetReport, or the call fails at run time and the error box is
             ' shown.
-            frmChild = Owner
+            frmOwner = Owner
 
             '-----------------------------------------------------------------------------------------------
             'モニタ処理カーソル
@@ -105,7 +105,7 @@ Public Class frmRPT000
                 'プレビューボタンの場合
                 If sender.Equals(btnView) Then
                     Dim Rpt As Object
-                    Rpt = frmChild.G_fncGetReport()
+                    Rpt = frmOwner.G_fncGetReport()
 
                     Rpt.G_fncRunDocument(P_stcNoStructure, iliPrinter.SelectedItem.Content, _
                                                                             Me.Text)
@@ -126,7 +126,7 @@ Public Class frmRPT000
                     ' The report is fetched and G_fncRunDocument is run a second time here, rather
                     ' than printing the document that was previewed.
                     Dim Rpt As Object
-                    Rpt = frmChild.G_fncGetReport()
+                    Rpt = frmOwner.G_fncGetReport()
 
                     Rpt.G_fncRunDocument(P_stcNoStructure, iliPrinter.SelectedItem.Content, _
                                                                             Me.Text)

@@ -562,7 +562,7 @@ Public Class frmRPT501
                                     ' copied, so every page except the last shows the mask. Only
                                     ' the last page is overwritten with the real total after the
                                     ' loop.
-                                    objEXCEL.CellsValue(Conf.intSumintPriceRow, Conf.intSumintPriceCol, "*****")
+                                    objEXCEL.CellsValue(Conf.intSumPriceRow, Conf.intSumPriceCol, "*****")
 
                                     intRow = Conf.intDetailStartRow
                                     intSeq += 1
@@ -604,7 +604,7 @@ Public Class frmRPT501
                             Loop
 
                             '集計欄設定
-                            objEXCEL.CellsValue(Conf.intSumintPriceRow, Conf.intSumintPriceCol, lonSum)
+                            objEXCEL.CellsValue(Conf.intSumPriceRow, Conf.intSumPriceCol, lonSum)
 
                             objEXCEL.SaveClose(True)
                         End Using
@@ -643,8 +643,8 @@ Public Class frmRPT501
         Dim intDateToCol As Integer
         Dim intUserNmRow As Integer
         Dim intUserNmCol As Integer
-        Dim intSumintPriceRow As Integer
-        Dim intSumintPriceCol As Integer
+        Dim intSumPriceRow As Integer
+        Dim intSumPriceCol As Integer
         Dim intDetailStartRow As Integer
         Dim intDetailEndRow As Integer
         Dim intWorkDtCol As Integer
@@ -682,8 +682,8 @@ Public Class frmRPT501
                                 intUserNmRow = UtilNumber.ToInt(Dbr.Item("VALUE1") & "")
                                 intUserNmCol = UtilNumber.ToInt(Dbr.Item("VALUE2") & "")
                             Case "10"
-                                intSumintPriceRow = UtilNumber.ToInt(Dbr.Item("VALUE1") & "")
-                                intSumintPriceCol = UtilNumber.ToInt(Dbr.Item("VALUE2") & "")
+                                intSumPriceRow = UtilNumber.ToInt(Dbr.Item("VALUE1") & "")
+                                intSumPriceCol = UtilNumber.ToInt(Dbr.Item("VALUE2") & "")
                             Case "90"
                                 intDetailStartRow = UtilNumber.ToInt(Dbr.Item("VALUE1") & "")
                                 intDetailEndRow = UtilNumber.ToInt(Dbr.Item("VALUE2") & "")

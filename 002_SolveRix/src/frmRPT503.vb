@@ -203,7 +203,7 @@ Public Class frmRPT503
     ''' <param name="sender">[Click] イベント発生オブジェクト</param>
     ''' <param name="e">イベントのデータ</param>
     ''' <remarks></remarks>
-    Private Sub btnMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
                                     Handles btnClose.Click
         Try
             Me.Close()

@@ -1817,7 +1817,7 @@ Public Module modBaseFunction
         ' Returns the fiscal year the argument falls in when the kind is 0. For any other kind it
         ' returns the quarter, 1 to 4, within that fiscal year.
         Dim datWork As Date
-        Dim intSettleMonth As Integer
+        Dim intQuarter As Integer
         Dim intSettleDay As Integer
         Dim bytSettleYear As Integer
         Dim bytReturnYear As Integer
@@ -1885,19 +1885,19 @@ Public Module modBaseFunction
             ' 31 March and an argument of 15 August, the year starts 1 April. Since 1 July ≤ 15
             ' August < 1 October, the result is quarter 2.
             If datArgs >= DateAdd("m", 9, DateAdd("d", 1, datWork)) Then
-                intSettleMonth = 4
+                intQuarter = 4
             ElseIf datArgs >= DateAdd("m", 6, DateAdd("d", 1, datWork)) Then
-                intSettleMonth = 3
+                intQuarter = 3
             ElseIf datArgs >= DateAdd("m", 3, DateAdd("d", 1, datWork)) Then
-                intSettleMonth = 2
+                intQuarter = 2
             Else
-                intSettleMonth = 1
+                intQuarter = 1
             End If
 
             If bytKindId = 0 Then
                 bytReturnYear = bytSettleYear
             Else
-                bytReturnYear = intSettleMonth
+                bytReturnYear = intQuarter
             End If
 
             Return bytReturnYear
