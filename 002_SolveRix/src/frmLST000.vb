@@ -58,9 +58,6 @@ Public Class frmLST000
             AddHandler eshList.ColumnHeaders.HeaderClick, AddressOf ColumnHeaders_HeadersClick
             AddHandler eshList.ColumnHeaders.HeaderDoubleClick, AddressOf ColumnHeaders_HeadersClick
 
-            Dim strView As String
-
-            strView = P_stcMasterInfo.strTableNm
             btnMST.Visible = blnDefView
 
             '一覧を再表示
@@ -100,9 +97,6 @@ Public Class frmLST000
         Try
             P_blnMsg = False
 
-            Dim strView As String
-
-            strView = P_stcMasterInfo.strTableNm
             '一覧を再表示
             P_fncListDisp()
 
@@ -479,7 +473,7 @@ Public Class frmLST000
             ' 15 it is fifteen 9s.
             If Me.P_blnSysCodeDisp = False Then
                 '機能対象外 不表示
-                objSBSql.Append(strWhere).Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(CInt(Me.iedCode.MaxLength), "9"c)))
+                objSBSql.Append(strWhere).Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(Me.iedCode.MaxLength, "9"c)))
                 strWhere = " AND "
             End If
 
@@ -590,7 +584,7 @@ Public Class frmLST000
                 objSbSql.Append(P_stcMasterInfo.strCodeColNm).Append(" = ").Append(UtilString.ToSql(Me.eshList.Item(0, intRow).Text))
                 If Me.P_blnSysCodeDisp = False Then
                     '機能対象外 不表示
-                    objSbSql.Append(" AND ").Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(CInt(Me.iedCode.MaxLength), "9"c)))
+                    objSbSql.Append(" AND ").Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(Me.iedCode.MaxLength, "9"c)))
                 End If
 
                 If P_stcMasterInfo.blnDelFlg = True Then
@@ -651,7 +645,7 @@ Public Class frmLST000
 
             If Me.P_blnSysCodeDisp = False Then
                 '機能対象外 不表示
-                objSBSql.Append(strWhere).Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(CInt(Me.iedCode.MaxLength), "9"c)))
+                objSBSql.Append(strWhere).Append(P_stcMasterInfo.strCodeColNm).Append(" <> ").Append(UtilString.ToSql("9".PadLeft(Me.iedCode.MaxLength, "9"c)))
                 strWhere = " AND "
             End If
 

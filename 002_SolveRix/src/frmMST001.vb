@@ -336,7 +336,7 @@ Partial Public Class frmMST001
                 End If
 
                 ' 桁数チェック
-                If UtilNumber.ToInt(eshList(LIST_COL_NO.USER_CD, intRow).Text.Length) <> 3 Then
+                If eshList(LIST_COL_NO.USER_CD, intRow).Text.Length <> 3 Then
                     ' Any code that is not exactly three characters fails, e.g. "07". LeaveCell
                     ' pads typed codes, so "7" normally arrives here as "007".
                     strMessage = eshList.ColumnHeaders(LIST_COL_NO.USER_CD, 0).Value & "が誤っています。"
@@ -674,7 +674,7 @@ Partial Public Class frmMST001
             End If
 
             ' 罫線設定
-            eshSheet.SetBorder(New GrapeCity.Win.ElTabelle.Range(0, 0, CType(eshSheet.MaxColumns, Integer) - 1, CType(eshSheet.MaxRows, Integer) - 1), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, GrapeCity.Win.ElTabelle.BorderLineStyle.Thin), GrapeCity.Win.ElTabelle.Borders.LeftBorder Or GrapeCity.Win.ElTabelle.Borders.RightBorder Or GrapeCity.Win.ElTabelle.Borders.TopBorder Or GrapeCity.Win.ElTabelle.Borders.BottomBorder Or GrapeCity.Win.ElTabelle.Borders.HorizontalBorder Or GrapeCity.Win.ElTabelle.Borders.VerticalBorder)
+            eshSheet.SetBorder(New GrapeCity.Win.ElTabelle.Range(0, 0, eshSheet.MaxColumns - 1, eshSheet.MaxRows - 1), New GrapeCity.Win.ElTabelle.BorderLine(G_stcUserInfo.objSheetLineColor, GrapeCity.Win.ElTabelle.BorderLineStyle.Thin), GrapeCity.Win.ElTabelle.Borders.LeftBorder Or GrapeCity.Win.ElTabelle.Borders.RightBorder Or GrapeCity.Win.ElTabelle.Borders.TopBorder Or GrapeCity.Win.ElTabelle.Borders.BottomBorder Or GrapeCity.Win.ElTabelle.Borders.HorizontalBorder Or GrapeCity.Win.ElTabelle.Borders.VerticalBorder)
 
             ' 変更フラグクリア
             P_blnChangeFlg = False

@@ -409,7 +409,7 @@ Public Class frmMST015
                     sbSql.Append("     ").Append(ToSql(Me.P_strKindCd))
                     ' CODE is the 1-based grid row, padded to 10 digits. Grid row 2 becomes
                     ' "0000000003".
-                    sbSql.Append("    ,").Append(ToSql(ToInt(i + 1).ToString("0000000000")))
+                    sbSql.Append("    ,").Append(ToSql((i + 1).ToString("0000000000")))
                     sbSql.Append("    ,0 ")           '削除フラグ
                     sbSql.Append("    ,NULL ")        '削除日付
                     sbSql.Append("    ,NOW() ")       '更新日付
@@ -429,7 +429,7 @@ Public Class frmMST015
                     sbSql.Append("    ,NULL ")        '文字列設定欄４
                     sbSql.Append("    ,0 ")           '削除可能フラグ
                     ' OUT_ORDER matches CODE, so the stored order is the grid order at save time.
-                    sbSql.Append("    ,").Append(ToInt(i + 1).ToString())        '表示順
+                    sbSql.Append("    ,").Append((i + 1).ToString())        '表示順
                     sbSql.Append("    ,NULL ")        '備考
                     sbSql.Append(" ) ")
 

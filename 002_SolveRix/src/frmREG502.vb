@@ -88,7 +88,7 @@ Partial Public Class frmREG502
 
             'ログインしているユーザーを設定
             iedUserCd.Text = G_stcAtInfo.strUserCd
-            lblUserNm.Text = CType(G_fncGetMasterName(MASTER_NO.USER, G_stcAtInfo.strUserCd), String)
+            lblUserNm.Text = G_fncGetMasterName(MASTER_NO.USER, G_stcAtInfo.strUserCd)
 
             '一か月と１日の切り替え
             lblPeriodTitle.Visible = P_bytDispType = DISP_TYPE.MONTH
@@ -389,7 +389,7 @@ Partial Public Class frmREG502
 
     Private Sub eshListRowHeaders_HeadersClick(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelle.ClickEventArgs)
         '選択された行を取得
-        Dim intInsertRow As Integer = CType(e.Row + 1, Integer)
+        Dim intInsertRow As Integer = e.Row + 1
 
         Try
             '表示モードのチェック
@@ -525,9 +525,7 @@ Partial Public Class frmREG502
 
     Private Sub eshList_ClippingData(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelle.ClippingDataEventArgs) Handles eshList.ClippingData
         Try
-            Dim sheet As GrapeCity.Win.ElTabelle.Sheet = eshList
-
-            Dim blocks As GrapeCity.Win.ElTabelle.Range() = sheet.GetBlocks(GrapeCity.Win.ElTabelle.BlocksType.Selection)
+            Dim blocks As GrapeCity.Win.ElTabelle.Range() = eshList.GetBlocks(GrapeCity.Win.ElTabelle.BlocksType.Selection)
 
             Dim col As Integer = 0
             Dim row As Integer = 0
@@ -847,8 +845,8 @@ Partial Public Class frmREG502
             eshSheet.ShortCuts.Add(Keys.Enter, New Integer() {GrapeCity.Win.ElTabelle.Command.LastFromCell})
             eshSheet.AllowClipboard = True
             ' Ten columns, from DAY through MEMO_NM.
-            eshSheet.MaxColumns = CInt(LIST_COL_NO.LAST_COL + 1)
-            eshSheet.MaxRows = CInt(LIST_COL_NO.MAX_ROW)
+            eshSheet.MaxColumns = LIST_COL_NO.LAST_COL + 1
+            eshSheet.MaxRows = LIST_COL_NO.MAX_ROW
             eshSheet.Font = New Font("ＭＳ ゴシック", 9)
             eshSheet.ForeColor = Color.Black
             eshSheet.DisabledForeColor = Color.Black
@@ -1015,16 +1013,16 @@ Partial Public Class frmREG502
                             eshSheet.MaxRows += 1
                         End If
 
-                        eshList(LIST_COL_NO.DAY, intIdx).Value = CType(.Item("WORK_DT").ToString, String)
-                        eshList(LIST_COL_NO.TRANSPORT, intIdx).Text = CType(.Item("TRANSPORT").ToString, String)
-                        eshList(LIST_COL_NO.TRANSPORT_NM, intIdx).Text = CType(.Item("TRANSPORT_NM").ToString, String)
-                        eshList(LIST_COL_NO.DEPARTURE, intIdx).Text = CType(.Item("DEPARTURE").ToString, String)
-                        eshList(LIST_COL_NO.DEPARTURE_NM, intIdx).Text = CType(.Item("DEPARTURE_NM").ToString, String)
-                        eshList(LIST_COL_NO.ARRIVAL, intIdx).Text = CType(.Item("ARRIVAL").ToString, String)
-                        eshList(LIST_COL_NO.ARRIVAL_NM, intIdx).Text = CType(.Item("ARRIVAL_NM").ToString, String)
-                        eshList(LIST_COL_NO.PRICE, intIdx).Value = CType(.Item("PRICE").ToString, String)
-                        eshList(LIST_COL_NO.MEMO, intIdx).Text = CType(.Item("MEMO_VALUE").ToString, String)
-                        eshList(LIST_COL_NO.MEMO_NM, intIdx).Text = CType(.Item("MEMO_NM").ToString, String)
+                        eshList(LIST_COL_NO.DAY, intIdx).Value = .Item("WORK_DT").ToString
+                        eshList(LIST_COL_NO.TRANSPORT, intIdx).Text = .Item("TRANSPORT").ToString
+                        eshList(LIST_COL_NO.TRANSPORT_NM, intIdx).Text = .Item("TRANSPORT_NM").ToString
+                        eshList(LIST_COL_NO.DEPARTURE, intIdx).Text = .Item("DEPARTURE").ToString
+                        eshList(LIST_COL_NO.DEPARTURE_NM, intIdx).Text = .Item("DEPARTURE_NM").ToString
+                        eshList(LIST_COL_NO.ARRIVAL, intIdx).Text = .Item("ARRIVAL").ToString
+                        eshList(LIST_COL_NO.ARRIVAL_NM, intIdx).Text = .Item("ARRIVAL_NM").ToString
+                        eshList(LIST_COL_NO.PRICE, intIdx).Value = .Item("PRICE").ToString
+                        eshList(LIST_COL_NO.MEMO, intIdx).Text = .Item("MEMO_VALUE").ToString
+                        eshList(LIST_COL_NO.MEMO_NM, intIdx).Text = .Item("MEMO_NM").ToString
                     Loop
                 End With
             End Using
@@ -1152,12 +1150,12 @@ Partial Public Class frmREG502
                     strSql.Append("    ,").Append(UtilString.ToSql(G_stcUserInfo.strUserCd))
                     strSql.Append("    ,NOW() ")
                     strSql.Append("    ,").Append(UtilString.ToSql(G_stcUserInfo.strUserCd))
-                    strSql.Append("    ,").Append(UtilString.ToSql(CType(eshList(LIST_COL_NO.TRANSPORT, intRow).Text, String)))
-                    strSql.Append("    ,").Append(UtilString.ToSql(CType(eshList(LIST_COL_NO.DEPARTURE, intRow).Text, String)))
-                    strSql.Append("    ,").Append(UtilString.ToSql(CType(eshList(LIST_COL_NO.ARRIVAL, intRow).Text, String)))
+                    strSql.Append("    ,").Append(UtilString.ToSql(eshList(LIST_COL_NO.TRANSPORT, intRow).Text))
+                    strSql.Append("    ,").Append(UtilString.ToSql(eshList(LIST_COL_NO.DEPARTURE, intRow).Text))
+                    strSql.Append("    ,").Append(UtilString.ToSql(eshList(LIST_COL_NO.ARRIVAL, intRow).Text))
                     ' The price is written as a number and is not quoted.
                     strSql.Append("    ,").Append(UtilNumber.ToLong(eshList(LIST_COL_NO.PRICE, intRow).Value))
-                    strSql.Append("    ,").Append(UtilString.ToSql(CType(eshList(LIST_COL_NO.MEMO, intRow).Text, String)))
+                    strSql.Append("    ,").Append(UtilString.ToSql(eshList(LIST_COL_NO.MEMO, intRow).Text))
                     strSql.Append(" ) ")
 
                     G_objDbClient.ExecuteNonQuery(strSql.ToString)

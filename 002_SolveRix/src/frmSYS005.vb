@@ -193,9 +193,8 @@ Public NotInheritable Class frmSYS005
             Dim r As Random = New Random()
             ' Next excludes its upper bound, so the starting speed is -10 to 9 pixels per step on
             ' each axis.
-            Dim dx As Double = r.[Next](-10, 10)
-            Dim dy As Double = r.[Next](-10, 10)
-            Dim i As Long = 0
+            Dim dx As Double = r.Next(-10, 10)
+            Dim dy As Double = r.Next(-10, 10)
             ' Bounces only change speed once the logo is out of bounds. A 0,0 start inside the
             ' window would therefore never move.
             If (dx = 0 AndAlso dy = 0) Then
@@ -204,21 +203,21 @@ Public NotInheritable Class frmSYS005
             While (True)
                 If (picLeft < 0) Then
                     ' Past the left edge, this forces a rightward step of 1 to 9.
-                    dx = r.[Next](1, 10)
+                    dx = r.Next(1, 10)
                 End If
 
                 If (picLeft + picWidth > Me.ClientSize.Width) Then
                     ' Past the right edge, this forces a leftward step of -10 to -2. The limits
                     ' are the client area, inside the title bar and borders.
-                    dx = r.[Next](-10, -1)
+                    dx = r.Next(-10, -1)
                 End If
 
                 If (picTop < 0) Then
-                    dy = r.[Next](1, 10)
+                    dy = r.Next(1, 10)
                 End If
 
                 If (picTop + picHeight > Me.ClientSize.Height) Then
-                    dy = r.[Next](-10, -1)
+                    dy = r.Next(-10, -1)
                 End If
 
                 picLeft = CType(picLeft + dx, Integer)

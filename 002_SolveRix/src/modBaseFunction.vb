@@ -450,8 +450,8 @@ Public Module modBaseFunction
                                 If Not objParent Is Nothing Then
                                     objParent.Visible = True
                                 End If
-                                If CType(idaTime, DateEx).Enabled = True Then
-                                    CType(idaTime, DateEx).Focus()
+                                If idaTime.Enabled = True Then
+                                    idaTime.Focus()
                                 End If
                                 Exit Function
                             End If
@@ -480,8 +480,8 @@ Public Module modBaseFunction
                                 If Not objParent Is Nothing Then
                                     objParent.Visible = True
                                 End If
-                                If CType(idaTime, DateEx).Enabled = True Then
-                                    CType(idaTime, DateEx).Focus()
+                                If idaTime.Enabled = True Then
+                                    idaTime.Focus()
                                 End If
                                 Exit Function
                             End If
@@ -1133,22 +1133,22 @@ Public Module modBaseFunction
             ' Items are cleared before the blank entry is added, so repeated calls do not pile up
             ' entries.
             If Not icoCombo1 Is Nothing Then
-                CType(icoCombo1, Combo).Items.Clear()
+                icoCombo1.Items.Clear()
             End If
             If Not icoCombo2 Is Nothing Then
-                CType(icoCombo2, Combo).Items.Clear()
+                icoCombo2.Items.Clear()
             End If
             If Not icoCombo3 Is Nothing Then
-                CType(icoCombo3, Combo).Items.Clear()
+                icoCombo3.Items.Clear()
             End If
             If Not icoCombo4 Is Nothing Then
-                CType(icoCombo4, Combo).Items.Clear()
+                icoCombo4.Items.Clear()
             End If
             If Not icoCombo5 Is Nothing Then
-                CType(icoCombo5, Combo).Items.Clear()
+                icoCombo5.Items.Clear()
             End If
             If Not icoCombo6 Is Nothing Then
-                CType(icoCombo6, Combo).Items.Clear()
+                icoCombo6.Items.Clear()
             End If
             If Not icoCombo1 Is Nothing AndAlso blnBlank1 = True Then
                 ' The blank entry carries the value -1.
@@ -1757,12 +1757,12 @@ Public Module modBaseFunction
                     ' closing period.
                     If bytKindId <= 2 Then
                         strDt = datArgs.Year.ToString("0000") & "/" & _
-                                intMonth.ToString("00").ToString() & "/" & intDay.ToString("00").ToString()
+                                intMonth.ToString("00") & "/" & intDay.ToString("00")
                         ' A day the month does not have, such as 31 in a 30-day month, is replaced
                         ' by that month's last day.
                         If Not IsDate(strDt) Then
                             strDt = UtilDate.ToDate(datArgs.Year.ToString("0000") & _
-                                     "/" & intMonth.ToString("00").ToString() & "/01").AddMonths(1).AddDays(-1)
+                                     "/" & intMonth.ToString("00") & "/01").AddMonths(1).AddDays(-1)
                         End If
                         ' Once the argument is past this year's settle date, the period end moves
                         ' on a year. Example: settle month 3, day 31 and an argument of 10 May in
@@ -1776,9 +1776,9 @@ Public Module modBaseFunction
                             strDt = UtilDate.ToDate(strDt).AddDays(1).AddYears(-1)
                         End If
                     Else
-                        strDt = datArgs.Year.ToString("0000") & "/" & datArgs.Month.ToString("00").ToString() & "/" & intDay.ToString("00").ToString()
+                        strDt = datArgs.Year.ToString("0000") & "/" & datArgs.Month.ToString("00") & "/" & intDay.ToString("00")
                         If Not IsDate(strDt) Then
-                            strDt = UtilDate.ToDate(datArgs.Year.ToString("0000") & "/" & datArgs.Month.ToString("00").ToString() & "/01").AddMonths(1).AddDays(-1)
+                            strDt = UtilDate.ToDate(datArgs.Year.ToString("0000") & "/" & datArgs.Month.ToString("00") & "/01").AddMonths(1).AddDays(-1)
                         End If
                         ' Example with settle day 20. An argument of 25 May gives 20 June for kind
                         ' 4 and 21 May for kind 3. An argument of 15 May gives 20 May and 21
@@ -2077,7 +2077,7 @@ Public Module modBaseFunction
             ' Negative minutes give "". Hours do not wrap at 24: 1500 gives "25:00", and 125 gives
             ' "2:05".
             If intMinute >= 0 Then
-                G_fncMinuteToTime = Fix((intMinute / 60)).ToString() & ":" & UtilNumber.ToInt(intMinute Mod 60).ToString("00")
+                G_fncMinuteToTime = Fix((intMinute / 60)).ToString() & ":" & (intMinute Mod 60).ToString("00")
             End If
 
         Catch ex As Exception

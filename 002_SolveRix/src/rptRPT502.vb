@@ -214,17 +214,15 @@ Public Class rptRPT502
             Dim datTo As Date = G_fncGetSettleDt( _
                                     ToDate(P_stcNoStructure.strNo1 & "/01"), 4)
             Dim strUserCode As String = P_stcNoStructure.strNo2
-            Dim brush As System.Drawing.Color
 
             'ページヘッダー配下のコントロールの背景色が透過色の場合、テキストを消去
             P_intDetailCnt = 0
             For Each objDetail As Object In Sections("PageHeader").Controls
                 If TypeOf objDetail Is DataDynamics.ActiveReports.TextBox Then
                     ' The objects are late-bound, and this file does not set Option Strict On.
-                    ' Color.Transparent is a shared member reached through an unset Color
-                    ' variable. Text boxes with a transparent background get their layout text
-                    ' cleared before data is filled in.
-                    If CType(objDetail.BackColor, System.Drawing.Color) = brush.Transparent Then
+                    ' Text boxes with a transparent background get their layout text cleared
+                    ' before data is filled in.
+                    If CType(objDetail.BackColor, System.Drawing.Color) = System.Drawing.Color.Transparent Then
                         objDetail.Text = ""
                     End If
                 End If
@@ -233,7 +231,7 @@ Public Class rptRPT502
             'ディテール配下のコントロールの背景色が透過色の場合、テキストを消去
             For Each objDetail As Object In Sections("Detail").Controls
                 If TypeOf objDetail Is DataDynamics.ActiveReports.TextBox Then
-                    If CType(objDetail.BackColor, System.Drawing.Color) = brush.Transparent Then
+                    If CType(objDetail.BackColor, System.Drawing.Color) = System.Drawing.Color.Transparent Then
                         objDetail.Text = ""
                     End If
                 End If
@@ -242,7 +240,7 @@ Public Class rptRPT502
             'ページフッター配下のコントロールの背景色が透過色の場合、テキストを消去
             For Each objDetail As Object In Sections("PageFooter").Controls
                 If TypeOf objDetail Is DataDynamics.ActiveReports.TextBox Then
-                    If CType(objDetail.BackColor, System.Drawing.Color) = brush.Transparent Then
+                    If CType(objDetail.BackColor, System.Drawing.Color) = System.Drawing.Color.Transparent Then
                         objDetail.Text = ""
                     End If
                 End If
