@@ -1819,8 +1819,8 @@ Public Module modBaseFunction
         Dim datWork As Date
         Dim intQuarter As Integer
         Dim intSettleDay As Integer
-        Dim bytSettleYear As Integer
-        Dim bytReturnYear As Integer
+        Dim intSettleYear As Integer
+        Dim intReturn As Integer
         Dim stcCompanyMaster As CompanyMaster
         Dim strSettleM As String
         Dim strSettleD As String
@@ -1858,21 +1858,21 @@ Public Module modBaseFunction
                 ' SETTLE_YEAR "0" names a fiscal year by the calendar year it starts in. Any other
                 ' value, including an empty one, names it by the year it ends in.
                 If strSettleYear = "0" Then
-                    bytSettleYear = UtilNumber.ToInt(strYear)
+                    intSettleYear = UtilNumber.ToInt(strYear)
                 Else
-                    bytSettleYear = UtilNumber.ToInt(DateAdd("yyyy", 1, datArgs).ToString("yyyy"))
+                    intSettleYear = UtilNumber.ToInt(DateAdd("yyyy", 1, datArgs).ToString("yyyy"))
                 End If
             Else
                 ' A settle date of 31 December makes the fiscal year the calendar year, so the
                 ' result is the argument's own year whatever SETTLE_YEAR says.
                 If datWork.ToString("MM") = "12" AndAlso UtilNumber.ToInt(datWork.ToString("dd")) >= 28 Then
-                    bytSettleYear = UtilNumber.ToInt(strYear)
+                    intSettleYear = UtilNumber.ToInt(strYear)
                     datWork = DateAdd("yyyy", -1, datWork)
                 Else
                     If strSettleYear = "0" Then
-                        bytSettleYear = UtilNumber.ToInt(DateAdd("yyyy", -1, datArgs).ToString("yyyy"))
+                        intSettleYear = UtilNumber.ToInt(DateAdd("yyyy", -1, datArgs).ToString("yyyy"))
                     Else
-                        bytSettleYear = UtilNumber.ToInt(strYear)
+                        intSettleYear = UtilNumber.ToInt(strYear)
                     End If
                     ' Stepping back one year makes datWork the settle date that opened the current
                     ' fiscal year.
@@ -1895,12 +1895,12 @@ Public Module modBaseFunction
             End If
 
             If bytKindId = 0 Then
-                bytReturnYear = bytSettleYear
+                intReturn = intSettleYear
             Else
-                bytReturnYear = intQuarter
+                intReturn = intQuarter
             End If
 
-            Return bytReturnYear
+            Return intReturn
 
         Catch ex As Exception
             Throw

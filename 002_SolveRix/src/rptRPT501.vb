@@ -93,12 +93,12 @@ Public Class rptRPT501
         If (dbReader.HasRows = True) Then
 
           Dim objCompanyMaster As CompanyMaster = New CompanyMaster("*")
-          Dim lngCnt As Integer
+          Dim intCnt As Integer
 
 
           Dim objDs As DataSet
 
-          lngCnt = 0
+          intCnt = 0
 
           txtSysdate.Text = G_objDbClient.Sysdate().ToString("yyyy年MM月dd日")
           txtCompanyNm.Text = objCompanyMaster.strCompanyNm
@@ -142,9 +142,9 @@ Public Class rptRPT501
 
             If (strArray(2) <> "") Then
               strArray(3) = "～"
-              ' lngCnt counts only days with a start time; it becomes the day total in the totals
+              ' intCnt counts only days with a start time; it becomes the day total in the totals
               ' row.
-              lngCnt = lngCnt + 1
+              intCnt = intCnt + 1
             Else
               strArray(3) = ""
             End If
@@ -188,7 +188,7 @@ Public Class rptRPT501
               strArray = New String(10) {}
               ' The totals row reuses the end-time column for the day count, for example 20 days
               ' shown as "20日".
-              strArray(4) = lngCnt.ToString() & "日"
+              strArray(4) = intCnt.ToString() & "日"
               strArray(5) = dbReaderSumData.Item("BREAK_TIME") & ""
               strArray(6) = dbReaderSumData.Item("WORK_TIME") & ""
               strArray(7) = dbReaderSumData.Item("RESERVE_TIME1") & ""
