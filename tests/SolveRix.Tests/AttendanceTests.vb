@@ -89,6 +89,39 @@ Public Class AttendanceTests
         End Using
     End Sub
 
+    ''' <summary>The drop-down lists on screen: Mono keeps every ToolStrip in ToolStripManager's list.</summary>
+    Private Shared Function OpenLists() As List(Of ContextMenuStrip)
+        Dim strips = CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), List(Of WeakReference))
+        Return strips.Select(Function(w) TryCast(w.Target, ContextMenuStrip)).Where(Function(m) m IsNot Nothing AndAlso m.Visible).ToList()
+    End Function
+
+    <Fact>
+    Public Sub REG501_TypeListOpensOnce_SoEachChoiceLandsInItsOwnRow()
+        Using dialogs As New DialogWatcher, main As New frmREG500
+            Dim reg = OpenREG501(main)
+            Dim sheet = reg.eshList
+            Dim grid = sheet.Controls.OfType(Of DataGridView)().Single()
+            ' Under Mono a click and then a double-click on the current cell each start an edit, and each opens the list.
+            sheet.ActivePosition = New Position(9, 13)
+            grid.BeginEdit(False) : grid.BeginEdit(False)
+            Dim list = OpenLists().Single()
+            list.Items(3).PerformClick()                        ' item 0 is the blank one, item 3 is code 03
+            Application.DoEvents()
+            Assert.Empty(OpenLists())
+            Assert.True(list.IsDisposed)
+            sheet.ActivePosition = New Position(9, 15)
+            grid.BeginEdit(False)
+            OpenLists().Single().Items(2).PerformClick()
+            Application.DoEvents()
+            Assert.Equal({"03", "02"}, {sheet.GetSupComboValue(9, 13), sheet.GetSupComboValue(9, 15)})
+
+            DialogWatcher.Raise(reg, "btnReg_Click")
+            Dim kinds = {13, 15}.Select(Function(r) CStr(G_objDbClient.ExecuteScalar("SELECT WORK_KIND_CD FROM BDT501 WHERE WORK_DT = ?", CDate(sheet(0, r).Text).ToString("yyyy-MM-dd HH:mm:ss"))))
+            Assert.Equal({"03", "02"}, kinds)
+            G_objDbClient.ExecuteNonQuery("DELETE FROM BDT501")      ' the other REG501 tests start from an empty month
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MST015_01_KeepsCodes_SoftDeletesRemovedOnes_AndREG501ComboFollows()
         Using main As New frmREG500

@@ -25,6 +25,7 @@ namespace GrapeCity.Win.ElTabelle
         Position active = new Position(0, 0);
         bool redraw = true, syncing;
         object dataSource;
+        ContextMenuStrip dropDown;
 
         public Sheet()
         {
@@ -493,12 +494,16 @@ namespace GrapeCity.Win.ElTabelle
             }
         }
 
-        // The combo's list under the cell; choosing an item is a user edit of the cell.
+        // The combo's list under the cell; choosing an item is a user edit of the cell. One list is open at a time (Mono's
+        // click and double-click each start an edit), and a closed list is released.
         bool DropDown(int column, int row)
         {
             if (row < 0 || row >= rows.Count || column < 0 || !(this[column, row].Editor is SuperiorComboEditor)) return false;
             if (grid.IsCurrentCellInEditMode) grid.EndEdit();
-            ContextMenuStrip menu = new ContextMenuStrip();
+            if (dropDown != null) dropDown.Close();
+            ContextMenuStrip menu = dropDown = new ContextMenuStrip();
+            // The item's Click follows Closed, so the list goes after it.
+            menu.Closed += (s, e) => { if (dropDown == menu) dropDown = null; grid.BeginInvoke((MethodInvoker)menu.Dispose); };
             foreach (ComboItem item in ((SuperiorComboEditor)this[column, row].Editor).Items)
             {
                 string text = item.Content == null ? "" : item.Content.ToString();
